@@ -1,0 +1,153 @@
+Imports System.IO
+Imports System.Threading
+Imports System.Net.NetworkInformation
+Imports System.Drawing.Drawing2D
+Imports System.Net.Sockets
+Imports System.Collections.ObjectModel
+Imports Jscape.Ssh
+
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+    Public pendingdownloads As String
+    Public ClientSocket As Socket = Nothing
+    ''' <summary>
+    ''' Byte holds 0 to 255; with default integer overflow checking, stepping past either end throws
+    ''' an OverflowException rather than wrapping.
+    ''' </summary>
+    Public AnimationState As Byte
+    ''' <summary>
+    ''' Collection(Of String) keeps duplicates and searches linearly, so adding a path twice stores
+    ''' it twice.
+    ''' </summary>
+    Dim ChangedPaths As New Collection(Of String)
+    Dim ChangedPathsDone As New Collection(Of String)
+    Dim IsLocked As Boolean
+    Dim RetryCount As Integer
+    ''' <summary>
+    ''' Starts True, unlike the other Boolean flags, which start False.
+    ''' </summary>
+    Dim closeornot As Boolean = True
+    Dim checkend As Boolean
+    Public LastStatus As String
+    Public server As Boolean
+    Public stpos As Point
+    Dim delf As Boolean
+    Dim threadsworing As Integer
+    Dim pendingsendings As New Collection(Of String)
+    Dim docs As New Collection(Of String)
+    Dim downloadbegin As Boolean
+    ''' <summary>
+    ''' Unsigned, so with default overflow checking a decrement below zero throws instead of going
+    ''' negative.
+    ''' </summary>
+    Dim autocount As UInteger
+    ''' <summary>
+    ''' These collections, alistbox1 and label7 are declared without New and stay Nothing until
+    ''' assigned.
+    ''' </summary>
+    Dim files As Collection
+    Dim senders As Collection
+    Dim times As Collection
+    Dim forras As Collection
+    Dim msg As Collection
+    Dim compress As Collection
+    Dim alistbox1 As ListBox
+    Dim label7 As Label
+    Dim masolastiltva As Boolean
+    Public sshlicense As String
+    ''' <summary>
+    ''' FileSystemWatcher raises its events on thread pool threads unless SynchronizingObject is
+    ''' set, and Collection(Of T) is not thread-safe, so handlers that touch these lists or any
+    ''' control must get back to the UI thread first.
+    ''' </summary>
+    Dim filefswatchers As New Collection(Of IO.FileSystemWatcher)
+    Public hovament As String
+    Public mappafswatchers As New Collection(Of IO.FileSystemWatcher)
+    Public watcherextensions As New Collection(Of Collection(Of String))
+    Public csoport As String
+    ''' <summary>
+    ''' A Public Const is compiled into every caller as a literal, so changing it needs all
+    ''' referencing code rebuilt.
+    ''' </summary>
+    Public Const MYVERSION As Double = 1.4
+    Dim cantcompress As Boolean
+    Public ListBox1 As New ListBox
+    ''' <summary>
+    ''' Each name gets its own New ListBox, so the two entry lists never share one instance.
+    ''' </summary>
+    Public _fileEntries, _folderEntries As New ListBox
+
+    ''' <summary>
+    ''' Field initializers that use New run before this call, so the collections and list boxes
+    ''' above already exist when the designer code runs.
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' The container is released only on an explicit Dispose, not from a finalizer, and is
+        ' Nothing when the designer added no component that needs it.
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        ' Runs on both paths so the base form always releases its handle and controls.
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents Timer4 As System.Windows.Forms.Timer
+    Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents LinkLabel23 As System.Windows.Forms.Button
+    Friend WithEvents TableLayoutPanel4 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents LinkLabel16 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel17 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel18 As System.Windows.Forms.Button
+    Friend WithEvents TableLayoutPanel5 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents LinkLabel19 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel20 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel21 As System.Windows.Forms.Button
+    Friend WithEvents TableLayoutPanel7 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents LinkLabel22 As System.Windows.Forms.Button
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents TableLayoutPanel6 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents LinkLabel24 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel25 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel26 As System.Windows.Forms.Button
+    Friend WithEvents TableLayoutPanel9 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Timer5 As System.Windows.Forms.Timer
+    Friend WithEvents TableLayoutPanel8 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents ListBox2 As System.Windows.Forms.ListBox
+    Friend WithEvents TableLayoutPanel3 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents LinkLabel7 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel10 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel12 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel4 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel6 As System.Windows.Forms.Button
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents ListBox3 As System.Windows.Forms.ListBox
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents LinkLabel1 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel9 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel11 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel3 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel2 As System.Windows.Forms.Button
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel15 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel5 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel13 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel8 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel14 As System.Windows.Forms.Button
+    Friend WithEvents sendworker As System.ComponentModel.BackgroundWorker
+    Friend WithEvents checkworker As System.ComponentModel.BackgroundWorker
+    Friend WithEvents checktimer As System.Windows.Forms.Timer
+    Friend WithEvents FájlokÉsMappákFigyelésénekSzüneteltetéseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FájlokÉsMappákFigyelésénekSzüneteltetéseToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,329 @@
+Imports System.IO
+Imports System.Text
+Public Class accept
+    Public files As New Collection
+    Public senders As New Collection
+    Public times As New Collection
+    Public forras As New Collection
+    Public msg As New Collection
+    Public compress As New Collection
+
+    Private Sub Label4_Textchanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label4.TextChanged
+        ToolTip1.SetToolTip(Label4, Label4.Text)
+    End Sub
+
+    Private Sub ListBox1_SelectedIndexchanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
+        If ListBox1.SelectedIndex = -1 Then
+            If ListBox1.Items.Count > 0 Then
+                ListBox1.SelectedIndex = 0
+            Else
+                Label4.Text = ""
+                Label5.Text = ""
+                Label6.Text = ""
+                Label7.Text = ""
+                Label9.Text = ""
+                Me.Hide()
+                Exit Sub
+            End If
+        End If
+        If files(ListBox1.SelectedIndex + 1).ToString.Substring(0, 6) = "ftp://" Then
+            Dim akt As String = files(ListBox1.SelectedIndex + 1).ToString.Substring(Len("ftp://"))
+            If InStr(akt, ":") > 0 And InStr(akt, "@") > 0 Then
+                akt = "ftp://" + akt.Substring(0, InStr(akt, ":") - 1) + akt.Substring(InStr(akt, "@") - 1)
+            End If
+            Label4.Text = akt
+        Else
+            Dim akt As String = files(ListBox1.SelectedIndex + 1)
+            If InStr(akt, ":") > 0 And InStr(akt, "@") > 0 Then
+                akt = "SFTP: " + akt.Substring(0, InStr(akt, ":") - 1) + akt.Substring(InStr(akt, "@") - 1)
+            End If
+            Label4.Text = akt
+        End If
+        Label5.Text = senders(ListBox1.SelectedIndex + 1)
+        Label6.Text = times(ListBox1.SelectedIndex + 1)
+        Label7.Text = forras(ListBox1.SelectedIndex + 1)
+        Label9.Text = msg(ListBox1.SelectedIndex + 1)
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        On Error Resume Next
+        If ListBox1.SelectedIndex = -1 Then
+            MsgBox("Ki kell választani, hogy melyik fájlt szeretné fogadni.", MsgBoxStyle.Critical, "Hiba")
+            Exit Sub
+        End If
+        Dim ing As String
+        If CheckBox2.Checked Then
+            If My.Computer.FileSystem.FileExists(Form1.hovament + "accept.sav") Then
+                Dim file1 As Int16 = FreeFile()
+                FileOpen(file1, Form1.hovament + "accept.sav", OpenMode.Input)
+                If Not EOF(file1) Then
+                    ing = LineInput(file1)
+                End If
+                FileClose(file1)
+            End If
+        End If
+        For i = ListBox1.SelectedItems.Count - 1 To 0 Step -1
+            Label7.Text = forras(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
+            Label5.Text = senders(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
+            If CheckBox2.Checked Then
+                ing = ing + Label7.Text + "|" + Label5.Text + "|"
+            End If
+            If CheckBox1.Checked Then
+                ing = ing + "|"
+                If My.Computer.FileSystem.FileExists(Label7.Text) Then
+                    If DateTime.Compare(FileDateTime(Label7.Text), Convert.ToDateTime(times(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1))) = 1 Then
+                        If MsgBox("A letöltés célján már létezik egy olyan fájl, ami később lett módosítva, mint amit most le szeretne tölteni. " + Label7.Text + vbCrLf + "Mindenképpen felül szeretné írni a fájlt?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Fájlküldés") = MsgBoxResult.No Then
+                            GoTo kov
+                        End If
+                    End If
+                End If
+                letolt(files(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1), Label7.Text, CBool(compress(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)), i)
+                Dim ext As String = Label7.Text
+                Dim larr As Byte = 0
+                While InStr(ext, ".") <> 0
+                    ext = ext.Substring(InStr(ext, "."))
+                    larr = larr + 1
+                End While
+                ext = Label7.Text
+                If larr > 1 Then
+                    ext = ext.Substring(0, Len(ext) - larr - 2)
+                End If
+kov:
+            Else
+                Dim tmpfile As String = files(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
+                While InStr(tmpfile, "/") <> 0
+                    tmpfile = tmpfile.Substring(InStr(tmpfile, "/"))
+                End While
+                SaveFileDialog1.FileName = tmpfile
+                SaveFileDialog1.ShowDialog()
+                If SaveFileDialog1.FileName = tmpfile Then
+                    Exit Sub
+                End If
+                ing = ing + SaveFileDialog1.FileName + "|"
+                If My.Computer.FileSystem.FileExists(SaveFileDialog1.FileName) Then
+                    If DateTime.Compare(FileDateTime(SaveFileDialog1.FileName), Convert.ToDateTime(times(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1))) = 1 Then
+                        If MsgBox("A letöltés célján már létezik egy olyan fájl, ami később lett módosítva, mint amit most le szeretne tölteni. " + SaveFileDialog1.FileName + vbCrLf + "Mindenképpen felül szeretné írni a fájlt?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Fájlküldés") = MsgBoxResult.No Then
+                            GoTo kov2
+                        End If
+                    End If
+                End If
+                letolt(files(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1), SaveFileDialog1.FileName, CBool(compress(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)), i)
+kov2:
+            End If
+            files.Remove(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
+            senders.Remove(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
+            times.Remove(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
+            forras.Remove(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
+            msg.Remove(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
+            compress.Remove(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
+            ListBox1.Items.Remove(ListBox1.SelectedItems(i))
+        Next
+        If CheckBox2.Checked Then
+            Dim file1 As Int16 = FreeFile()
+            FileOpen(file1, Form1.hovament + "accept.sav", OpenMode.Output)
+            PrintLine(file1, ing)
+            FileClose(file1)
+        End If
+        Dim massage As String
+        For i = 0 To ListBox1.Items.Count - 1
+            massage = massage & msg(i + 1) & "|"
+            massage = massage & files(i + 1) & "|"
+            massage = massage & times(i + 1) & "|"
+            massage = massage & senders(i + 1) & "|"
+            massage = massage & forras(i + 1) & "|"
+            massage = massage & compress(i + 1) & "|"
+        Next
+        Dim file2 As Int16 = FreeFile()
+        FileOpen(file2, Form1.hovament + "send.txt", OpenMode.Output)
+        PrintLine(file2, massage)
+        FileClose(file2)
+        If Form1.csoport.StartsWith("s") Then
+            Dim tmpnev As String = Form1.csoport.Substring(Len("sftp://"))
+            Dim portnum As String = tmpnev.Substring(0, InStr(tmpnev, ":") - 1)
+            tmpnev = tmpnev.Substring(InStr(tmpnev, ":"))
+            Dim jelszo As String = tmpnev.Substring(0, InStr(tmpnev, "@") - 1)
+            tmpnev = tmpnev.Substring(InStr(tmpnev, "@"))
+            Dim ip As String = tmpnev.Substring(0, InStr(tmpnev, "/") - 1)
+            tmpnev = tmpnev.Substring(InStr(tmpnev, "/"))
+            Form1.sftpupload(ip, portnum, jelszo, tmpnev & Form1.username & "computer.txt", Form1.hovament + "send.txt")
+        Else
+            My.Computer.Network.UploadFile(Form1.hovament + "send.txt", Form1.csoport & Form1.username & "computer.txt")
+        End If
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        On Error Resume Next
+        If ListBox1.SelectedIndex = -1 Then
+            MsgBox("Ki kell választani, hogy melyik fájlt szeretné elutasítani.", MsgBoxStyle.Critical, "Hiba")
+            Exit Sub
+        End If
+        If MsgBox("Biztosan el szeretné utasítani ez(eke)t a fájlküldés(eke)t?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Biztosan?") = MsgBoxResult.No Then
+            Exit Sub
+        End If
+        For i = ListBox1.SelectedItems.Count - 1 To 0 Step -1
+            If Not files(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1).ToString.StartsWith("ftp") Then
+                Dim tmpnev As String = files(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1).ToString
+                Dim portnum As String = tmpnev.Substring(0, InStr(tmpnev, ":") - 1)
+                tmpnev = tmpnev.Substring(InStr(tmpnev, ":"))
+                Dim jelszo As String = tmpnev.Substring(0, InStr(tmpnev, "@") - 1)
+                tmpnev = tmpnev.Substring(InStr(tmpnev, "@"))
+                Dim ip As String = tmpnev.Substring(0, InStr(tmpnev, "/") - 1)
+                tmpnev = tmpnev.Substring(InStr(tmpnev, "/"))
+                Dim connectdetails As New Jscape.Ssh.SshParameters(ip, portnum, jelszo)
+                Dim sshclient As New Jscape.Sftp.Sftp(connectdetails)
+                sshclient.LicenseKey = Form1.sshlicense
+                Dim szam As String
+                sshclient.Connect()
+                sshclient.Download(Form1.hovament + "hanyembernekkuldi.txt", tmpnev + ".hanyembernekkuldi")
+                szam = My.Computer.FileSystem.ReadAllText(Form1.hovament + "hanyembernekkuldi.txt")
+                If szam <= 1 Then
+                    sshclient.DeleteFile(tmpnev)
+                    sshclient.DeleteFile(tmpnev + ".hanyembernekkuldi")
+                Else
+                    szam = szam - 1
+                    My.Computer.FileSystem.WriteAllText(Form1.hovament + "hanyembernekkuldi.txt", szam, False)
+                    sshclient.Upload(Form1.hovament + "hanyembernekkuldi.txt", tmpnev + ".hanyembernekkuldi")
+                End If
+                sshclient.Disconnect()
+            End If
+            files.Remove(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
+            senders.Remove(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
+            times.Remove(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
+            forras.Remove(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
+            msg.Remove(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
+            compress.Remove(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
+            ListBox1.Items.Remove(ListBox1.SelectedItems(i))
+        Next
+        Dim massage As String
+        For i = 0 To ListBox1.Items.Count - 1
+            massage = massage & msg(i + 1) & "|"
+            massage = massage & files(i + 1) & "|"
+            massage = massage & times(i + 1) & "|"
+            massage = massage & senders(i + 1) & "|"
+            massage = massage & forras(i + 1) & "|"
+            massage = massage & compress(i + 1) & "|"
+        Next
+        Dim file2 As Int16 = FreeFile()
+        FileOpen(file2, Form1.hovament + "send.txt", OpenMode.Output)
+        PrintLine(file2, massage)
+        FileClose(file2)
+        If Form1.csoport.StartsWith("s") Then
+            Dim tmpnev As String = Form1.csoport.Substring(Len("sftp://"))
+            Dim portnum As String = tmpnev.Substring(0, InStr(tmpnev, ":") - 1)
+            tmpnev = tmpnev.Substring(InStr(tmpnev, ":"))
+            Dim jelszo As String = tmpnev.Substring(0, InStr(tmpnev, "@") - 1)
+            tmpnev = tmpnev.Substring(InStr(tmpnev, "@"))
+            Dim ip As String = tmpnev.Substring(0, InStr(tmpnev, "/") - 1)
+            tmpnev = tmpnev.Substring(InStr(tmpnev, "/"))
+            Form1.sftpupload(ip, portnum, jelszo, tmpnev & Form1.username & "computer.txt", Form1.hovament + "send.txt")
+        Else
+            My.Computer.Network.UploadFile(Form1.hovament + "send.txt", Form1.csoport & Form1.username & "computer.txt")
+        End If
+    End Sub
+
+    Private Sub Label7_Textchanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label7.TextChanged
+        ToolTip2.SetToolTip(Label7, Label7.Text)
+    End Sub
+
+    Private Sub Label4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label4.Click
+
+    End Sub
+
+    Private Sub accept_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        e.Cancel = True
+        On Error Resume Next
+        Dim file2 As Int16 = FreeFile()
+        FileOpen(file2, Form1.hovament + "acceptsettings.sav", OpenMode.Output)
+        PrintLine(file2, CheckBox1.Checked & "|" & CheckBox2.Checked)
+        FileClose(file2)
+        Me.Hide()
+    End Sub
+
+    Private Sub accept_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        If My.Computer.FileSystem.FileExists(Form1.hovament + "acceptsettings.sav") Then
+            Dim file1 As Int16 = FreeFile()
+            FileOpen(file1, Form1.hovament + "acceptsettings.sav", OpenMode.Input)
+            Dim bete As String = LineInput(file1)
+            CheckBox1.Checked = bete.Substring(0, InStr(bete, "|") - 1)
+            CheckBox2.Checked = bete.Substring(InStr(bete, "|"))
+            FileClose(file1)
+        End If
+    End Sub
+    Public Sub letolt(ByVal honnan As String, ByVal hova As String, ByVal compress As Boolean, ByVal i As Integer)
+        If Form1.server Then
+            letolt2(i, hova, compress)
+            Exit Sub
+        End If
+        On Error GoTo naha
+        Dim filename As String = hova
+        Dim conv As String
+        While InStr(filename, "\") <> 0
+            conv = conv + filename.Substring(0, InStr(filename, "\"))
+            filename = filename.Substring(InStr(filename, "\"))
+        End While
+        Dim conv2 As String
+        Dim nevresz As String = filename
+        While InStr(nevresz, ".") <> 0
+            conv2 = conv2 + nevresz.Substring(0, InStr(nevresz, "."))
+            nevresz = nevresz.Substring(InStr(nevresz, "."))
+        End While
+        conv2 = conv2.Substring(0, Len(conv2) - 1)
+        If Not My.Computer.FileSystem.DirectoryExists(hova.Substring(0, InStrRev(hova, "\") - 1)) Then
+            My.Computer.FileSystem.CreateDirectory(hova.Substring(0, InStrRev(hova, "\") - 1))
+        End If
+        If honnan.StartsWith("ftp") = False Then
+            Dim nev As String = honnan
+            Dim portnum As String = nev.Substring(0, InStr(nev, ":") - 1)
+            nev = nev.Substring(InStr(nev, ":"))
+            Dim jelszo As String = nev.Substring(0, InStr(nev, "@") - 1)
+            nev = nev.Substring(InStr(nev, "@"))
+            Dim ip As String = nev.Substring(0, InStr(nev, "/") - 1)
+            nev = nev.Substring(InStr(nev, "/"))
+            If Not My.Computer.FileSystem.DirectoryExists(Form1.hovament + "Temp") Then
+                My.Computer.FileSystem.CreateDirectory(Form1.hovament + "Temp")
+            End If
+            Dim aktszam As String
+            Dim connectdetails As New Jscape.Ssh.SshParameters(ip, portnum, jelszo)
+            Dim sshclient As New Jscape.Sftp.Sftp(connectdetails)
+            sshclient.LicenseKey = Form1.sshlicense
+            sshclient.Connect()
+            sshclient.Download(Form1.hovament + "Temp\" + filename, nev)
+            sshclient.Download(Form1.hovament + "hanyembernekkuldi.txt", nev + ".hanyembernekkuldi")
+            aktszam = My.Computer.FileSystem.ReadAllText(Form1.hovament + "hanyembernekkuldi.txt")
+            If aktszam <= 1 Then
+                sshclient.DeleteFile(nev)
+                sshclient.DeleteFile(nev + ".hanyembernekkuldi")
+            Else
+                aktszam = aktszam - 1
+                My.Computer.FileSystem.WriteAllText(Form1.hovament + "hanyembernekkuldi.txt", aktszam, False)
+                sshclient.Upload(Form1.hovament + "hanyembernekkuldi.txt", nev + ".hanyembernekkuldi")
+            End If
+            sshclient.Disconnect()
+        Else
+            My.Computer.Network.DownloadFile(honnan, Form1.hovament + "Temp\" + filename, "", "", False, 2000000000, True)
+        End If
+        If compress = True Then
+            Form1.delifinside(hova.Substring(0, InStrRev(hova, ".") - 1), 920000000000000L)
+            Shell(Chr(34) + Form1.hovament + "7za" + Chr(34) + " x " + Chr(34) + Form1.hovament + "Temp\" + filename + Chr(34) + " -o" + Chr(34) + conv + Chr(34) + " -y", AppWinStyle.Hide, True)
+            Form1.delifinside(hova, 50000000L)
+        Else
+            Form1.delifinside(hova, 920000000000000L)
+            FileCopy(Form1.hovament + "Temp\" + filename, hova)
+            Form1.delifinside(hova, 50000000L)
+        End If
+        My.Computer.FileSystem.DeleteDirectory(Form1.hovament + "Temp", FileIO.DeleteDirectoryOption.DeleteAllContents)
+        Exit Sub
+naha:
+        MsgBox("A letöltés megszakadt.", MsgBoxStyle.Critical, "Letöltés")
+    End Sub
+    Public Sub letolt2(ByVal i As Integer, ByVal hova As String, ByVal compress As Boolean)
+        On Error GoTo intermedier
+        If Form1.pendingdownloads = "" Then
+            Form1.ClientSocket.Send(Encoding.UTF8.GetBytes("receive" & i & "|"))
+        End If
+        Form1.pendingdownloads = Form1.pendingdownloads & i & "|" & hova & "|" & compress & "|"
+        Exit Sub
+intermedier:
+        MsgBox("A letöltés megszakadt.", MsgBoxStyle.Critical, "Letöltés")
+    End Sub
+End Class
