@@ -233,7 +233,7 @@ hiba:
         ClientSocket.Send(System.Text.Encoding.UTF8.GetBytes("EndTransfer"), System.Net.Sockets.SocketFlags.None)
     End Sub
 
-    Private Sub send(ByVal forras As String, ByVal cel As String, ByVal com As String, ByVal msg As String, ByVal aliascompress As String)
+    Public Sub send(ByVal forras As String, ByVal cel As String, ByVal com As String, ByVal msg As String, ByVal aliascompress As String)
         If My.Computer.Network.IsAvailable = False Then Exit Sub
         ' With this in effect, a failing upload or file step is skipped and the following steps
         ' still run.

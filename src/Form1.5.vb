@@ -240,7 +240,7 @@ lab:
     ''' ListBox3, ListBox1 and _fileEntries share one index order; fileadd adds to all three
     ''' together. Errors are ignored, so a bad record loads partly and the tooltip is still updated.
     ''' </summary>
-    Private Sub ListBox3_SelectedIndexchanged(sender As Object, e As System.EventArgs)
+    Private Sub ListBox3_SelectedIndexchanged(sender As Object, e As System.EventArgs) Handles ListBox3.SelectedIndexChanged
         On Error Resume Next
         LoadSettingsFromFirstList()
         If ListBox3.SelectedIndex = -1 Then
@@ -331,7 +331,7 @@ lab:
         ' ListBox2, _folderEntries, watcherextensions and mappafswatchers must share one index
         ' order.
         figyel.CheckBox4.Checked = watcherextensions(ListBox2.SelectedIndex).Count > 0
-        kit.loadch2(watcherextensions(ListBox2.SelectedIndex))
+        FileFilterForm.loadch2(watcherextensions(ListBox2.SelectedIndex))
         figyel.CheckBox6.Checked = mappafswatchers(ListBox2.SelectedIndex).IncludeSubdirectories
 
         figyel.updtbox()
@@ -342,6 +342,9 @@ lab:
 
     Private Sub LinkLabel1_LinkClicked(sender As System.Object, e As System.EventArgs) Handles LinkLabel1.Click
         fileadd()
+    End Sub
+    Private Sub LinkLabel2_LinkClicked(sender As System.Object, e As System.EventArgs) Handles LinkLabel2.Click
+        filedel()
     End Sub
     Private Sub fileadd()
         OpenFileDialog1.Title = "Válassza ki az(oka)t a fájl(oka)t, amelyről biztonsági mentéseket szeretne létrehozni!"

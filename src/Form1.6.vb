@@ -26,8 +26,8 @@ Partial Public Class Form1
         ' indexes in step.
         If figyel.CheckBox4.Checked Then
             Dim i As Integer
-            For i = 1 To kit.chtexts.Items.Count
-                If kit.chch.Items(i - 1) = True Then kiterj.Add(CStr(kit.chtexts.Items(i - 1)))
+            For i = 1 To FileFilterForm.chtexts.Items.Count
+                If FileFilterForm.CheckStates.Items(i - 1) = True Then kiterj.Add(CStr(FileFilterForm.chtexts.Items(i - 1)))
             Next
         End If
 
@@ -49,6 +49,10 @@ Partial Public Class Form1
 
     Private Sub LinkLabel6_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel6.Click
         mappadel()
+    End Sub
+
+    Private Sub LinkLabel7_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel7.Click
+        mappaadd()
     End Sub
 
     Private Sub mappadel()

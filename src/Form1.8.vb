@@ -22,6 +22,10 @@ Partial Public Class Form1
         Form2.ShowDialog()
     End Sub
 
+    Private Sub LinkLabel5_LinkClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles LinkLabel5.Click
+        Form2.ShowDialog()
+    End Sub
+
     Private Sub SzinkronizálásIndításaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SzinkronizálásIndításaToolStripMenuItem.Click
         On Error GoTo errorhandle
         Shell("C:\program files\zenmevex\szinkronizalas\szinkronizalas.exe")
@@ -219,7 +223,7 @@ Dsz2:
                                     Dim mappedbase As String
                                     mappedbase = LastStatus.Substring(0, InStr(LastStatus, "|") - 1)
                                     combined = mappedbase & "\" & accept.forras(filesod).ToString.Substring(Len(forrasout))
-                                    If Not IsInsideFolder(combined, mappedbase) Then GoTo Dsz4
+                                    If Not IsInsideFolder(mappedbase, combined) Then GoTo Dsz4
                                     If My.Computer.FileSystem.FileExists(combined) Then
                                         If DateTime.Compare(FileDateTime(combined), Convert.ToDateTime(accept.times(filesod))) = 1 Then If MsgBox("A letöltés célján már létezik egy olyan fájl, ami később lett módosítva, mint amit most le szeretne tölteni. Mindenképpen felül szeretné írni a fájlt?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Fájlküldés") = MsgBoxResult.No Then GoTo Dsz4
                                     End If
@@ -248,17 +252,6 @@ Dsz3:
         End If
         LastStatus = ""
     End Sub
-
-    Private Function IsInsideFolder(ByVal target As String, ByVal folder As String) As Boolean
-        Try
-            Dim full As String = IO.Path.GetFullPath(target)
-            Dim root As String = IO.Path.GetFullPath(folder & "\")
-            If Not root.EndsWith("\") Then root = root & "\"
-            Return full.StartsWith(root, StringComparison.OrdinalIgnoreCase)
-        Catch ex As Exception
-            Return False
-        End Try
-    End Function
 
     Private Sub fileFSWatcher_Changed(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs)
         If masolastiltva = True Then Exit Sub

@@ -269,7 +269,7 @@ Partial Public Class Form1
         End While
         Return p & f & "_b" & i & k
     End Function
-    Private Sub GroupBox3_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GroupBox3_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox3.Resize
         ' The 20-pixel margin leaves room below the button row; ListBox2 follows ListBox3 so the
         ' two lists stay the same height.
         ListBox3.Height = GroupBox3.Height - TableLayoutPanel2.Height - 20

@@ -150,4 +150,112 @@ Partial Public Class Form1
     Friend WithEvents checktimer As System.Windows.Forms.Timer
     Friend WithEvents FájlokÉsMappákFigyelésénekSzüneteltetéseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents FájlokÉsMappákFigyelésénekSzüneteltetéseToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+
+    ''' <summary>
+    ''' Removes the selected watched files from ListBox3, ListBox1, _fileEntries and their watcher,
+    ''' as mappadel does for folders.
+    ''' </summary>
+    Private Sub filedel()
+        If ListBox3.SelectedIndex = -1 Then
+            MsgBox("Ki kell választani, hogy melyik fájlt szeretné törölni.", MsgBoxStyle.Critical, "Hiba")
+            Exit Sub
+        End If
+        ' Backwards, so the indexes still to be removed do not shift.
+        For i As Integer = ListBox3.SelectedIndices.Count - 1 To 0 Step -1
+            Dim n As Integer = ListBox3.SelectedIndices(i)
+            filefswatchers(n).EnableRaisingEvents = False
+            filefswatchers.RemoveAt(n)
+            _fileEntries.Items.RemoveAt(n)
+            ListBox1.Items.RemoveAt(n)
+            ListBox3.Items.RemoveAt(n)
+        Next
+        If ListBox3.Items.Count > 0 And ListBox3.SelectedIndex = -1 Then ListBox3.SelectedIndex = 0
+    End Sub
+
+    ''' <summary>
+    ''' Watches one file. SynchronizingObject brings its events to the UI thread.
+    ''' </summary>
+    Private Sub addfilewatcher(ByVal path As String)
+        Dim watcher As New IO.FileSystemWatcher(IO.Path.GetDirectoryName(path), IO.Path.GetFileName(path))
+        watcher.SynchronizingObject = Me
+        AddHandler watcher.Changed, AddressOf fileFSWatcher_Changed
+        watcher.EnableRaisingEvents = True
+        filefswatchers.Add(watcher)
+    End Sub
+
+    Private Sub addmappawatcher(ByVal path As String, ByVal includeSubdirectories As Boolean)
+        Dim watcher As New IO.FileSystemWatcher(path)
+        watcher.IncludeSubdirectories = includeSubdirectories
+        watcher.SynchronizingObject = Me
+        AddHandler watcher.Changed, AddressOf mappaFSWatcher_Changed
+        watcher.EnableRaisingEvents = True
+        mappafswatchers.Add(watcher)
+    End Sub
+
+    ''' <summary>
+    ''' Reads back what Form2.ment saved and rebuilds the lists and watchers. With
+    ''' csakbeallitasok True only the settings and the computer name are read.
+    ''' </summary>
+    Private Sub fileload(ByVal csakbeallitasok As Boolean)
+        Dim f As Short
+        If My.Computer.FileSystem.FileExists(hovament & "beallitasok.sav") Then
+            f = FreeFile()
+            FileOpen(f, hovament & "beallitasok.sav", OpenMode.Input)
+            Form2.CheckBox1.Checked = LineInput(f)
+            Form2.CheckBox4.Checked = LineInput(f)
+            csoport = LineInput(f)
+            Form2.TextBox2.Text = LineInput(f)
+            username = LineInput(f)
+            uname.loggedin = LineInput(f)
+            FileClose(f)
+            kapcsolodas()
+        End If
+        If csakbeallitasok Then Exit Sub
+        If My.Computer.FileSystem.FileExists(hovament & "kit.sav") Then
+            f = FreeFile()
+            FileOpen(f, hovament & "kit.sav", OpenMode.Input)
+            If Not EOF(f) Then FileFilterForm.loadch(LineInput(f))
+            FileClose(f)
+        End If
+        If Not My.Computer.FileSystem.FileExists(hovament & "figyeles.sav") Then Exit Sub
+        f = FreeFile()
+        FileOpen(f, hovament & "figyeles.sav", OpenMode.Input)
+        For i As Integer = 1 To CInt(LineInput(f))
+            Dim fajl As String = LineInput(f)
+            ListBox1.Items.Add(fajl)
+            ListBox3.Items.Add(LineInput(f))
+            _fileEntries.Items.Add(LineInput(f))
+            addfilewatcher(fajl)
+        Next
+        For i As Integer = 1 To CInt(LineInput(f))
+            Dim mappa As String = LineInput(f)
+            ListBox2.Items.Add(mappa)
+            _folderEntries.Items.Add(LineInput(f))
+            Dim almappak As Boolean = LineInput(f)
+            Dim kiterjesztesek As New Collection(Of String)
+            For Each kiterjesztes As String In LineInput(f).Split("|"c)
+                If kiterjesztes <> "" Then kiterjesztesek.Add(kiterjesztes)
+            Next
+            watcherextensions.Add(kiterjesztesek)
+            addmappawatcher(mappa, almappak)
+        Next
+        FileClose(f)
+    End Sub
+
+    ''' <summary>
+    ''' Server mode: once a computer name is set and Form2 names a server (host:port), connects to
+    ''' it, makes this computer known by its name and receives in BackgroundWorker1.
+    ''' </summary>
+    Public Sub kapcsolodas()
+        If server Or Not uname.loggedin Or Form2.TextBox2.Text = "" Then Exit Sub
+        Try
+            ClientSocket = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+            ClientSocket.Connect(Form2.TextBox2.Text.Split(":"c)(0), CInt(Form2.TextBox2.Text.Split(":"c)(1)))
+            ClientSocket.Send(System.Text.Encoding.UTF8.GetBytes("login" & username & "|"))
+            server = True
+            BackgroundWorker1.RunWorkerAsync()
+        Catch ex As Exception
+            username = "Nem lehet csatlakozni"
+        End Try
+    End Sub
 End Class
