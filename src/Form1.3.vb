@@ -70,8 +70,8 @@ Partial Public Class Form1
             asd = asd.Substring(InStr(asd, "|"))
             ' Only the last path segment goes to the list box, so "C:\Docs\a.txt" shows as
             ' "a.txt".
-            While InStr(az, "\") <> 0
-                az = az.Substring(InStr(az, "\"))
+            While InStr(az, IO.Path.DirectorySeparatorChar) <> 0
+                az = az.Substring(InStr(az, IO.Path.DirectorySeparatorChar))
             End While
             alistbox1.Items.Add(az)
             compress.Add(asd.Substring(0, InStr(asd, "|") - 1))

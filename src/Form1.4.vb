@@ -53,8 +53,8 @@ Partial Public Class Form1
             Dim wait As String = snd.Substring(0, InStr(snd, "|") - 1)
             forras.Add(wait)
             snd = snd.Substring(InStr(snd, "|"))
-            While wait.Contains("\")
-                wait = wait.Substring(InStr(wait, "\"))
+            While wait.Contains(IO.Path.DirectorySeparatorChar)
+                wait = wait.Substring(InStr(wait, IO.Path.DirectorySeparatorChar))
             End While
             alistbox1.Items.Add(wait)
             compress.Add(snd.Substring(0, InStr(snd, "|") - 1))
@@ -258,6 +258,9 @@ hiba:
             While fileneve.Contains("\")
                 fileneve = fileneve.Substring(InStr(fileneve, "\"))
             End While
+            While fileneve.Contains(IO.Path.DirectorySeparatorChar)
+                fileneve = fileneve.Substring(InStr(fileneve, IO.Path.DirectorySeparatorChar))
+            End While
             Dim cel2 As String = cel
             ' Going by the order of the arguments passed to sftpupload, cel is
             ' user:password@host/folder/. Here protocol holds the user and username holds the
@@ -304,6 +307,9 @@ hiba:
             Dim fileneve As String = forras
             While fileneve.Contains("\")
                 fileneve = fileneve.Substring(InStr(fileneve, "\"))
+            End While
+            While fileneve.Contains(IO.Path.DirectorySeparatorChar)
+                fileneve = fileneve.Substring(InStr(fileneve, IO.Path.DirectorySeparatorChar))
             End While
             ' The timeout is in milliseconds. 2,000,000,000 ms is about 23 days, just under the
             ' Int32 maximum.

@@ -372,8 +372,8 @@ lab:
                 ListBox1.Items.Add(OpenFileDialog1.FileNames.GetValue(c))
                 Dim ks As String = OpenFileDialog1.FileNames.GetValue(c)
                 ' Strips through the last "\": "C:\a\b.txt" becomes "b.txt".
-                While Not InStr(ks, "\") = 0
-                    ks = ks.Substring(InStr(ks, "\"))
+                While Not InStr(ks, IO.Path.DirectorySeparatorChar) = 0
+                    ks = ks.Substring(InStr(ks, IO.Path.DirectorySeparatorChar))
                 End While
                 ListBox3.Items.Add(ks)
             Next

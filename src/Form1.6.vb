@@ -113,9 +113,9 @@ Partial Public Class Form1
             Dim teszt2 As String = ""
             ' teszt2 gathers everything up to and including the last backslash. "C:\a\b.txt" gives
             ' "C:\a\".
-            While InStr(teszt, "\") <> 0
-                teszt2 = teszt2 & teszt.Substring(0, InStr(teszt, "\"))
-                teszt = teszt.Substring(InStr(teszt, "\"))
+            While InStr(teszt, IO.Path.DirectorySeparatorChar) <> 0
+                teszt2 = teszt2 & teszt.Substring(0, InStr(teszt, IO.Path.DirectorySeparatorChar))
+                teszt = teszt.Substring(InStr(teszt, IO.Path.DirectorySeparatorChar))
             End While
             If Not dirs.Contains(teszt2) Then dirs.Add(teszt2)
         Next
@@ -218,10 +218,10 @@ hiba:
         If InStr(what, "_b") = 0 Then Return False
         Dim what2 As String = what
         Dim pathdir As String = ""
-        While InStr(what2, "\") <> 0
+        While InStr(what2, IO.Path.DirectorySeparatorChar) <> 0
             ' Keeps everything up to the last backslash, so only the file name is left in what2.
-            pathdir = pathdir & what2.Substring(0, InStr(what2, "\"))
-            what2 = what2.Substring(InStr(what2, "\"))
+            pathdir = pathdir & what2.Substring(0, InStr(what2, IO.Path.DirectorySeparatorChar))
+            what2 = what2.Substring(InStr(what2, IO.Path.DirectorySeparatorChar))
         End While
         If InStr(what2.Substring(InStr(what2, "_b") + 1), ".") = 0 Then Return False
         ' Requires digits between "_b" and the first dot of the file name. For "a_b3.txt", InStr
@@ -248,9 +248,9 @@ hiba:
                     If str.Substring(0, InStr(str, "|") - 1) = "Nincs meghatározott hely" Then
                         Dim filename1 As String = ListBox1.Items.Item(ListBox3.Items.IndexOf(ListBox3.SelectedItems(i)))
                         Dim dir As String = ""
-                        While InStr(filename1, "\") <> 0
-                            dir = dir & filename1.Substring(0, InStr(filename1, "\"))
-                            filename1 = filename1.Substring(InStr(filename1, "\"))
+                        While InStr(filename1, IO.Path.DirectorySeparatorChar) <> 0
+                            dir = dir & filename1.Substring(0, InStr(filename1, IO.Path.DirectorySeparatorChar))
+                            filename1 = filename1.Substring(InStr(filename1, IO.Path.DirectorySeparatorChar))
                         End While
                         Dim myfiles As Collections.ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(dir)
                         For j = 0 To myfiles.Count - 1

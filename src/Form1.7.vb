@@ -92,8 +92,8 @@ Partial Public Class Form1
                     Dim j As Integer
                     For j = 0 To myDirectoryFiles.Count - 1
                         fncopy = myDirectoryFiles.Item(j)
-                        Do Until InStr(fncopy, "\") = 0
-                            fncopy = fncopy.Substring(InStr(fncopy, "\"))
+                        Do Until InStr(fncopy, IO.Path.DirectorySeparatorChar) = 0
+                            fncopy = fncopy.Substring(InStr(fncopy, IO.Path.DirectorySeparatorChar))
                         Loop
                         If CStr((fstipuse.Substring(0, InStr(fstipuse, "|") - 1))) Then
                             fstipuse = fstipuse.Substring(InStr(fstipuse, "|"))
@@ -108,8 +108,8 @@ Partial Public Class Form1
                             fstipusd = ""
                             fstipuse = fstipuse.Substring(InStr(fstipuse, "|"))
                             fncopy = myDirectoryFiles.Item(j)
-                            Do Until InStr(fncopy, "\") = 0
-                                fncopy = fncopy.Substring(InStr(fncopy, "\"))
+                            Do Until InStr(fncopy, IO.Path.DirectorySeparatorChar) = 0
+                                fncopy = fncopy.Substring(InStr(fncopy, IO.Path.DirectorySeparatorChar))
                             Loop
 
                         End If

@@ -100,9 +100,9 @@ errorhandle:
                     forrasout = ""
                     Dim forras As String
                     forras = destination
-                    While InStr(forras, "\") <> 0
-                        forrasout = forrasout + forras.Substring(0, InStr(forras, "\"))
-                        forras = forras.Substring(InStr(forras, "\"))
+                    While InStr(forras, IO.Path.DirectorySeparatorChar) <> 0
+                        forrasout = forrasout + forras.Substring(0, InStr(forras, IO.Path.DirectorySeparatorChar))
+                        forras = forras.Substring(InStr(forras, IO.Path.DirectorySeparatorChar))
                     End While
 
                     Dim sok As String
@@ -172,8 +172,8 @@ errorhandle:
                 spath = LastStatus.Substring(0, InStr(LastStatus, "|") - 1)
                 accept.forras.Add(spath)
                 LastStatus = LastStatus.Substring(InStr(LastStatus, "|"))
-                While InStr(spath, "\") <> 0
-                    spath = spath.Substring(InStr(spath, "\"))
+                While InStr(spath, IO.Path.DirectorySeparatorChar) <> 0
+                    spath = spath.Substring(InStr(spath, IO.Path.DirectorySeparatorChar))
                 End While
                 accept.files.Add(spath)
                 accept.ListBox1.Items.Add(spath)

@@ -105,17 +105,17 @@ Partial Public Class Form1
             If currentitem.Substring(0, InStr(currentitem, "|") - 1) = "Nincs meghatározott hely" Then
                 Dim q As String = f
                 Dim dir As String = ""
-                While InStr(q, "\") <> 0
-                    dir = dir & q.Substring(0, InStr(q, "\"))
-                    q = q.Substring(InStr(q, "\"))
+                While InStr(q, IO.Path.DirectorySeparatorChar) <> 0
+                    dir = dir & q.Substring(0, InStr(q, IO.Path.DirectorySeparatorChar))
+                    q = q.Substring(InStr(q, IO.Path.DirectorySeparatorChar))
                 End While
                 ' The name is split at its first dot, so "a.tar.gz" gives "a" and ".tar.gz".
                 FileSystem.FileCopy(f, hanyadikmentesjon(q.Substring(0, InStr(q, ".") - 1), q.Substring(InStr(q, ".") - 1), dir))
             Else
                 Dim q As String = f
                 Dim dir As String = ""
-                While InStr(q, "\") <> 0
-                    q = q.Substring(InStr(q, "\"))
+                While InStr(q, IO.Path.DirectorySeparatorChar) <> 0
+                    q = q.Substring(InStr(q, IO.Path.DirectorySeparatorChar))
                 End While
                 FileSystem.FileCopy(f, hanyadikmentesjon(q.Substring(0, InStr(q, ".") - 1), q.Substring(InStr(q, ".") - 1), currentitem.Substring(0, InStr(currentitem, "|") - 1) & "\"))
             End If
@@ -127,8 +127,8 @@ Partial Public Class Form1
         If CBool(currentitem.Substring(0, InStr(currentitem, "|") - 1)) Then 'ha klikken van egy ilyen masolat
             currentitem = currentitem.Substring(InStr(currentitem, "|"))
             Dim filename As String = f
-            While InStr(filename, "\") <> 0
-                filename = filename.Substring(InStr(filename, "\"))
+            While InStr(filename, IO.Path.DirectorySeparatorChar) <> 0
+                filename = filename.Substring(InStr(filename, IO.Path.DirectorySeparatorChar))
             End While
             FileSystem.FileCopy(f, currentitem.Substring(0, InStr(currentitem, "|") - 1) & "\" & filename)
         End If
@@ -142,8 +142,8 @@ Partial Public Class Form1
             currentitem = currentitem.Substring(InStr(currentitem, "|"))
             currentitem = currentitem.Substring(InStr(currentitem, "|"))
             Dim filename As String = f
-            While InStr(filename, "\") <> 0
-                filename = filename.Substring(InStr(filename, "\"))
+            While InStr(filename, IO.Path.DirectorySeparatorChar) <> 0
+                filename = filename.Substring(InStr(filename, IO.Path.DirectorySeparatorChar))
             End While
             Dim key As String = currentitem.Substring(0, InStr(currentitem, "|") - 1)
             currentitem = currentitem.Substring(InStr(currentitem, "|"))
@@ -171,8 +171,8 @@ Partial Public Class Form1
                 send(f, key, jelszo, mpt, "")
             Else
                 Dim filename2 As String = f
-                While InStr(filename2, "\") <> 0
-                    filename2 = filename2.Substring(InStr(filename2, "\"))
+                While InStr(filename2, IO.Path.DirectorySeparatorChar) <> 0
+                    filename2 = filename2.Substring(InStr(filename2, IO.Path.DirectorySeparatorChar))
                 End While
                 send(hovament & "Temp\" & filename2 & "." & opt, key, jelszo, mpt, f & "." & opt)
             End If
@@ -188,16 +188,16 @@ Partial Public Class Form1
             If currentitem.Substring(0, InStr(currentitem, "|") - 1) = "Nincs meghatározott hely" Then
                 Dim q As String = f
                 Dim dir As String = ""
-                While InStr(q, "\") <> 0
-                    dir = dir & q.Substring(0, InStr(q, "\"))
-                    q = q.Substring(InStr(q, "\"))
+                While InStr(q, IO.Path.DirectorySeparatorChar) <> 0
+                    dir = dir & q.Substring(0, InStr(q, IO.Path.DirectorySeparatorChar))
+                    q = q.Substring(InStr(q, IO.Path.DirectorySeparatorChar))
                 End While
                 FileSystem.FileCopy(f, hanyadikmentesjon(q.Substring(0, InStr(q, ".") - 1), q.Substring(InStr(q, ".") - 1), dir))
             Else
                 Dim q As String = f
                 Dim dir As String = ""
-                While InStr(q, "\") <> 0
-                    q = q.Substring(InStr(q, "\"))
+                While InStr(q, IO.Path.DirectorySeparatorChar) <> 0
+                    q = q.Substring(InStr(q, IO.Path.DirectorySeparatorChar))
                 End While
                 FileSystem.FileCopy(f, hanyadikmentesjon(q.Substring(0, InStr(q, ".") - 1), q.Substring(InStr(q, ".") - 1), currentitem.Substring(0, InStr(currentitem, "|") - 1) & "\"))
             End If
@@ -233,8 +233,8 @@ Partial Public Class Form1
             Dim key As String = currentitem.Substring(0, InStr(currentitem, "|") - 1)
             currentitem = currentitem.Substring(InStr(currentitem, "|"))
             Dim filename As String = f
-            While InStr(filename, "\") <> 0
-                filename = filename.Substring(InStr(filename, "\"))
+            While InStr(filename, IO.Path.DirectorySeparatorChar) <> 0
+                filename = filename.Substring(InStr(filename, IO.Path.DirectorySeparatorChar))
             End While
             Dim opt As String
             If CBool(currentitem.Substring(0, InStr(currentitem, "|") - 1)) And cantcompress = False Then 'ha kell tomoriteni

@@ -257,9 +257,9 @@ kov2:
         On Error GoTo naha
         Dim filename As String = hova
         Dim conv As String
-        While InStr(filename, "\") <> 0
-            conv = conv + filename.Substring(0, InStr(filename, "\"))
-            filename = filename.Substring(InStr(filename, "\"))
+        While InStr(filename, IO.Path.DirectorySeparatorChar) <> 0
+            conv = conv + filename.Substring(0, InStr(filename, IO.Path.DirectorySeparatorChar))
+            filename = filename.Substring(InStr(filename, IO.Path.DirectorySeparatorChar))
         End While
         Dim conv2 As String
         Dim nevresz As String = filename
@@ -268,8 +268,8 @@ kov2:
             nevresz = nevresz.Substring(InStr(nevresz, "."))
         End While
         conv2 = conv2.Substring(0, Len(conv2) - 1)
-        If Not My.Computer.FileSystem.DirectoryExists(hova.Substring(0, InStrRev(hova, "\") - 1)) Then
-            My.Computer.FileSystem.CreateDirectory(hova.Substring(0, InStrRev(hova, "\") - 1))
+        If Not My.Computer.FileSystem.DirectoryExists(hova.Substring(0, InStrRev(hova, IO.Path.DirectorySeparatorChar) - 1)) Then
+            My.Computer.FileSystem.CreateDirectory(hova.Substring(0, InStrRev(hova, IO.Path.DirectorySeparatorChar) - 1))
         End If
         If honnan.StartsWith("ftp") = False Then
             Dim nev As String = honnan

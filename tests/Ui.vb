@@ -1,0 +1,140 @@
+Imports System.Reflection
+Imports Backup_Maker
+
+''' <summary>
+''' Drives the program as a person would: runs the test thread's messages, answers the modal
+''' windows that open, and starts the program's main window as My.Application does.
+''' </summary>
+Friend Module Ui
+    Private ReadOnly steps As New Queue(Of Tuple(Of Func(Of Form, Boolean), Action(Of Form)))
+    Private lastTarget As Form
+    Private lastHidden As Boolean
+    Private WithEvents stepTimer As Timer
+
+    Public ReadOnly Property Forms As Global.Backup_Maker.My.MyProject.MyForms
+        Get
+            Return Global.Backup_Maker.My.MyProject.Forms
+        End Get
+    End Property
+
+    ''' <summary>Runs this thread's messages until done() holds or the time is up.</summary>
+    Public Function Until(ByVal done As Func(Of Boolean), Optional ByVal seconds As Integer = 30) As Boolean
+        Dim watch = Stopwatch.StartNew()
+        While watch.Elapsed.TotalSeconds < seconds
+            Application.DoEvents()
+            If done() Then Return True
+            Threading.Thread.Sleep(20)
+        End While
+        Return done()
+    End Function
+
+    ''' <summary>Queues an answer for the next modal window of type T.</summary>
+    Public Sub Answer(Of T As Form)(ByVal act As Action(Of T))
+        Answer(Function(f) TypeOf f Is T, Sub(f) act(CType(f, T)))
+    End Sub
+
+    Public Sub Answer(ByVal matches As Func(Of Form, Boolean), ByVal act As Action(Of Form))
+        If lastTarget IsNot Nothing AndAlso Not lastTarget.Visible Then lastHidden = True
+        steps.Enqueue(Tuple.Create(matches, act))
+        If stepTimer Is Nothing Then stepTimer = New Timer With {.Interval = 100}
+        stepTimer.Start()
+    End Sub
+
+    ''' <summary>True when every queued answer has been given.</summary>
+    Public ReadOnly Property Answered As Boolean
+        Get
+            Return steps.Count = 0
+        End Get
+    End Property
+
+    Private Sub stepTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles stepTimer.Tick
+        If lastTarget IsNot Nothing AndAlso Not lastTarget.Visible Then lastHidden = True
+        If steps.Count = 0 Then stepTimer.Stop() : Exit Sub
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.Modal AndAlso f.Visible AndAlso steps.Peek().Item1(f) AndAlso (f IsNot lastTarget OrElse lastHidden) Then
+                Dim st = steps.Dequeue()
+                lastTarget = f
+                lastHidden = False
+                ' Run from the message loop, not inside Tick: a step may open a nested modal
+                ' window, and the timer does not tick again while Tick runs.
+                f.BeginInvoke(st.Item2, f)
+                Exit Sub
+            End If
+        Next
+    End Sub
+
+    ''' <summary>The file dialog: types the path and opens it.</summary>
+    Public Sub ChooseFile(ByVal path As String)
+        Answer(Function(f) All(f).OfType(Of ComboBox)().Any(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown) AndAlso All(f).Any(Function(c) c.GetType().Name = "MWFFileView"),
+               Sub(f)
+                   All(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                   CType(f.AcceptButton, Button).PerformClick()
+               End Sub)
+    End Sub
+
+    ''' <summary>The folder dialog: picks the folder and presses OK.</summary>
+    Public Sub ChooseFolder(ByVal dialog As FolderBrowserDialog, ByVal path As String)
+        Answer(Function(f) All(f).Any(Function(c) c.GetType().Name = "FolderBrowserTreeView"),
+               Sub(f)
+                   dialog.SelectedPath = path
+                   CType(f.AcceptButton, Button).PerformClick()
+               End Sub)
+    End Sub
+
+    ''' <summary>A message box: presses the button with this caption ("Yes", "No", "OK").</summary>
+    Public Sub Press(ByVal caption As String)
+        Answer(Function(f) f.GetType().Name = "MessageBoxForm",
+               Sub(f) All(f).OfType(Of Button)().First(Function(b) b.Text = caption).PerformClick())
+    End Sub
+
+    Private Function All(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(k) {k}.Concat(All(k)))
+    End Function
+
+    ''' <summary>The program's folder, where the program keeps its files (Form1.hovament).</summary>
+    Public ReadOnly Property ProgramFolder As String
+        Get
+            Return IO.Path.GetDirectoryName(GetType(Form1).Assembly.Location)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Shows a fresh main window as the program's start does (Form1_Load runs), with no saved
+    ''' state left from an earlier test.
+    ''' </summary>
+    Public Function StartProgram() As Form1
+        For Each saved In {"beallitasok.sav", "figyeles.sav", "kit.sav", "accept.sav", "acceptsettings.sav"}
+            IO.File.Delete(IO.Path.Combine(ProgramFolder, saved))
+        Next
+        Forms.Form1 = Nothing
+        For Each p As PropertyInfo In GetType(Global.Backup_Maker.My.MyProject.MyForms).GetProperties()
+            If p.CanWrite AndAlso p.Name <> "Form1" Then p.SetValue(Forms, Nothing)
+        Next
+        steps.Clear()
+        lastTarget = Nothing
+        Dim main = Forms.Form1
+        main.Show()
+        Until(Function() main.hovament IsNot Nothing)
+        Return main
+    End Function
+
+    ''' <summary>Stops the watchers of the main window, so nothing of a test outlives it.</summary>
+    Public Sub StopProgram(ByVal main As Form1)
+        For Each w In Watchers(main, "filefswatchers").Concat(main.mappafswatchers)
+            w.EnableRaisingEvents = False
+        Next
+        main.talca.Visible = False
+        main.Hide()
+    End Sub
+
+    Public Function Watchers(ByVal main As Form1, ByVal name As String) As IEnumerable(Of IO.FileSystemWatcher)
+        Return CType(GetType(Form1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Public).GetValue(main), IEnumerable(Of IO.FileSystemWatcher))
+    End Function
+
+    ''' <summary>A fresh folder for a test's files.</summary>
+    Public Function NewFolder() As String
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "bm-" & Guid.NewGuid().ToString("N").Substring(0, 8))
+        IO.Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+End Module
