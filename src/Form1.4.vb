@@ -238,7 +238,9 @@ hiba:
         ' With this in effect, a failing upload or file step is skipped and the following steps
         ' still run.
         On Error Resume Next
-        com = com & ";"
+        ' The recipients come as "PC1;PC2;" from a watch entry and as "PC1;PC2" from automata; either
+        ' way each name ends in one ";".
+        com = com.TrimEnd(";"c) & ";"
         ' In server mode no dialog is shown, so forras must already be set.
         If server = True Then
             sendserver(forras, com, msg, aliascompress)

@@ -271,6 +271,9 @@ kov2:
         If Not My.Computer.FileSystem.DirectoryExists(hova.Substring(0, InStrRev(hova, IO.Path.DirectorySeparatorChar) - 1)) Then
             My.Computer.FileSystem.CreateDirectory(hova.Substring(0, InStrRev(hova, IO.Path.DirectorySeparatorChar) - 1))
         End If
+        If Not My.Computer.FileSystem.DirectoryExists(Form1.hovament + "Temp") Then
+            My.Computer.FileSystem.CreateDirectory(Form1.hovament + "Temp")
+        End If
         If honnan.StartsWith("ftp") = False Then
             Dim nev As String = honnan
             Dim portnum As String = nev.Substring(0, InStr(nev, ":") - 1)
@@ -279,9 +282,6 @@ kov2:
             nev = nev.Substring(InStr(nev, "@"))
             Dim ip As String = nev.Substring(0, InStr(nev, "/") - 1)
             nev = nev.Substring(InStr(nev, "/"))
-            If Not My.Computer.FileSystem.DirectoryExists(Form1.hovament + "Temp") Then
-                My.Computer.FileSystem.CreateDirectory(Form1.hovament + "Temp")
-            End If
             Dim aktszam As String
             Dim connectdetails As New Jscape.Ssh.SshParameters(ip, portnum, jelszo)
             Dim sshclient As New Jscape.Sftp.Sftp(connectdetails)

@@ -102,9 +102,9 @@ Friend Module Ui
     ''' Shows a fresh main window as the program's start does (Form1_Load runs), with no saved
     ''' state left from an earlier test.
     ''' </summary>
-    Public Function StartProgram() As Form1
+    Public Function StartProgram(Optional ByVal keepSaved As Boolean = False) As Form1
         For Each saved In {"beallitasok.sav", "figyeles.sav", "kit.sav", "accept.sav", "acceptsettings.sav"}
-            IO.File.Delete(IO.Path.Combine(ProgramFolder, saved))
+            If Not keepSaved Then IO.File.Delete(IO.Path.Combine(ProgramFolder, saved))
         Next
         Forms.Form1 = Nothing
         For Each p As PropertyInfo In GetType(Global.Backup_Maker.My.MyProject.MyForms).GetProperties()

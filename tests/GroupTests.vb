@@ -1,0 +1,165 @@
+Imports Backup_Maker
+
+''' <summary>
+''' Sending through the group location and receiving from it. The servers are the ones
+''' tests/run starts: FTP on 127.0.0.1:2121 (anonymous) and SSH on 127.0.0.1:22 (user bmtest).
+''' One program plays computer A and then computer B, as two copies with two names would.
+''' </summary>
+Public Class GroupTests
+    Implements IDisposable
+    Private Const Ftp As String = "ftp://127.0.0.1:2121/"
+    Private Const Sftp As String = "bmtest:bmpass@127.0.0.1/"
+    Private ReadOnly ftpRoot As String = Environment.GetEnvironmentVariable("BM_FTP_ROOT")
+    Private Const SftpHome As String = "/home/bmtest/"
+    Private ReadOnly main As Form1 = StartProgram()
+    Private ReadOnly dir As String = NewFolder()
+    Private ReadOnly group As String = "g" & Guid.NewGuid().ToString("N").Substring(0, 6)
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        StopProgram(main)
+    End Sub
+
+    Private Sub SetGroup(ByVal location As String)
+        Answer(Of Form2)(Sub(f)
+                             f.TextBox1.Text = location
+                             f.OK_Button.PerformClick()
+                         End Sub)
+        main.LinkLabel5.PerformClick()
+    End Sub
+
+    Private Sub BeComputer(ByVal name As String)
+        Answer(Of uname)(Sub(u)
+                             u.TextBox1.Text = name
+                             u.OK_Button.PerformClick()
+                         End Sub)
+        main.LinkLabel15.PerformClick()
+    End Sub
+
+    ''' <summary>The "Mentés" menu item: reads this computer's list, as the timer does.</summary>
+    Private Sub CheckNow()
+        Until(Function() Not main.checkworker.IsBusy)
+        main.MentésToolStripMenuItem1.PerformClick()
+        Until(Function() Not main.checkworker.IsBusy)
+        Until(Function() False, 2)
+    End Sub
+
+    Private Sub WatchWithUpload(ByVal watched As String, ByVal location As String, ByVal recipients As String)
+        ChooseFile(watched)
+        Answer(Of figyel)(Sub(f)
+                              f.CheckBox1.Checked = False
+                              f.CheckBox3.Checked = True
+                              f.TextBox1.Text = location
+                              f.TextBox6.Text = recipients
+                              f.TextBox5.Text = "Üdv"
+                              f.OK_Button.PerformClick()
+                          End Sub)
+        main.LinkLabel1.PerformClick()
+    End Sub
+
+    Private Function Text(ByVal path As String) As String
+        Return If(File.Exists(path), File.ReadAllText(path), "")
+    End Function
+
+    <Fact>
+    Public Sub FtpChangeReachesTheRecipient_WhoAcceptsIt_AndByRuleTheNextOne()
+        Dim lists = Path.Combine(ftpRoot, group), uploads = Path.Combine(ftpRoot, group & "up")
+        Directory.CreateDirectory(lists)
+        Directory.CreateDirectory(uploads)
+        SetGroup(Ftp & group & "/")
+        BeComputer("gepb")
+        CheckNow()
+        Assert.True(File.Exists(Path.Combine(lists, "GEPBcomputer.txt")))
+
+        BeComputer("gepa")
+        Dim watched = Path.Combine(dir, "jelentes.txt")
+        File.WriteAllText(watched, "v1")
+        WatchWithUpload(watched, Ftp & group & "up/", "gepb;")
+        File.WriteAllText(watched, "v2")
+        Assert.True(Until(Function() Text(Path.Combine(lists, "GEPBcomputer.txt")).Contains("jelentes.txt|")))
+        Assert.Equal("v2", File.ReadAllText(Path.Combine(uploads, "jelentes.txt")))
+        Assert.Contains("Üdv|" & Ftp & group & "up/jelentes.txt|", Text(Path.Combine(lists, "GEPBcomputer.txt")))
+
+        BeComputer("gepb")
+        CheckNow()
+        Dim accept = Forms.accept
+        Assert.True(accept.Visible)
+        Assert.Equal({"jelentes.txt"}, accept.ListBox1.Items.Cast(Of String)())
+        Assert.Equal("GEPA", accept.Label5.Text)
+        Dim target = Path.Combine(NewFolder(), "kapott.txt")
+        accept.ListBox1.SelectedIndex = 0
+        accept.CheckBox1.Checked = False
+        accept.CheckBox2.Checked = True
+        ChooseFile(target)
+        accept.Button1.PerformClick()
+        Assert.Equal("v2", Text(target))
+        Assert.DoesNotContain("jelentes.txt", Text(Path.Combine(lists, "GEPBcomputer.txt")))
+
+        BeComputer("gepa")
+        File.WriteAllText(watched, "v3")
+        Assert.True(Until(Function() Text(Path.Combine(lists, "GEPBcomputer.txt")).Contains("jelentes.txt|")))
+        accept.Hide()
+        BeComputer("gepb")
+        CheckNow()
+        Assert.True(Until(Function() Text(target) = "v3"))
+        Assert.False(accept.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub RejectingRemovesTheRecord()
+        Dim lists = Path.Combine(ftpRoot, group)
+        Directory.CreateDirectory(lists)
+        File.WriteAllText(Path.Combine(lists, "GEPBcomputer.txt"),
+            "a|" & Ftp & "x/egy.txt|2026.12.15. 10:00:00|GEPA|/tmp/egy.txt|False|b|" & Ftp & "x/ketto.txt|2026.12.15. 10:00:00|GEPA|/tmp/ketto.txt|False|")
+        SetGroup(Ftp & group & "/")
+        BeComputer("gepb")
+        CheckNow()
+        Dim accept = Forms.accept
+        Assert.Equal({"egy.txt", "ketto.txt"}, accept.ListBox1.Items.Cast(Of String)())
+        accept.ListBox1.SelectedIndex = 0
+        Press("Yes")
+        accept.Button2.PerformClick()
+        Assert.Equal({"ketto.txt"}, accept.ListBox1.Items.Cast(Of String)())
+        Dim list = Text(Path.Combine(lists, "GEPBcomputer.txt"))
+        Assert.DoesNotContain("egy.txt", list)
+        Assert.Contains("ketto.txt", list)
+    End Sub
+
+    <Fact>
+    Public Sub SftpCountGoesDownAndTheLastFetchDeletesTheFile()
+        Dim lists = SftpHome & group, uploads = SftpHome & group & "up"
+        For Each d In {lists, uploads}
+            Directory.CreateDirectory(d)
+            Process.Start("chown", "bmtest " & d).WaitForExit()
+        Next
+        SetGroup("sftp://" & Sftp & group & "/")
+        BeComputer("gepb")
+        CheckNow()
+        BeComputer("gepc")
+        CheckNow()
+        Assert.True(File.Exists(Path.Combine(lists, "GEPCcomputer.txt")))
+
+        BeComputer("gepa")
+        Dim watched = Path.Combine(dir, "terv.txt")
+        File.WriteAllText(watched, "v1")
+        WatchWithUpload(watched, Sftp & group & "up/", "gepb;gepc;")
+        File.WriteAllText(watched, "v2")
+        Assert.True(Until(Function() Text(Path.Combine(lists, "GEPCcomputer.txt")).Contains("terv.txt|")))
+        Assert.Equal("2", Text(Path.Combine(uploads, "terv.txt.hanyembernekkuldi")))
+
+        Dim accept = Forms.accept
+        For Each computer In {"gepb", "gepc"}
+            BeComputer(computer)
+            CheckNow()
+            Assert.Equal({"terv.txt"}, accept.ListBox1.Items.Cast(Of String)())
+            Dim target = Path.Combine(NewFolder(), "terv.txt")
+            accept.ListBox1.SelectedIndex = 0
+            accept.CheckBox1.Checked = False
+            ChooseFile(target)
+            accept.Button1.PerformClick()
+            Assert.Equal("v2", Text(target))
+            If computer = "gepb" Then Assert.Equal("1", Text(Path.Combine(uploads, "terv.txt.hanyembernekkuldi")))
+        Next
+        Assert.False(File.Exists(Path.Combine(uploads, "terv.txt")))
+        Assert.False(File.Exists(Path.Combine(uploads, "terv.txt.hanyembernekkuldi")))
+    End Sub
+End Class
