@@ -7,10 +7,6 @@ Imports Backup_Maker
 ''' </summary>
 Public Class GroupTests
     Implements IDisposable
-    Private Const Ftp As String = "ftp://127.0.0.1:2121/"
-    Private Const Sftp As String = "bmtest:bmpass@127.0.0.1/"
-    Private ReadOnly ftpRoot As String = Environment.GetEnvironmentVariable("BM_FTP_ROOT")
-    Private Const SftpHome As String = "/home/bmtest/"
     Private ReadOnly main As Form1 = StartProgram()
     Private ReadOnly dir As String = NewFolder()
     Private ReadOnly group As String = "g" & Guid.NewGuid().ToString("N").Substring(0, 6)
@@ -19,58 +15,27 @@ Public Class GroupTests
         StopProgram(main)
     End Sub
 
-    Private Sub SetGroup(ByVal location As String)
-        Answer(Of Form2)(Sub(f)
-                             f.TextBox1.Text = location
-                             f.OK_Button.PerformClick()
-                         End Sub)
-        main.LinkLabel5.PerformClick()
-    End Sub
-
-    Private Sub BeComputer(ByVal name As String)
-        Answer(Of uname)(Sub(u)
-                             u.TextBox1.Text = name
-                             u.OK_Button.PerformClick()
-                         End Sub)
-        main.LinkLabel15.PerformClick()
-    End Sub
-
-    ''' <summary>The "Mentés" menu item: reads this computer's list, as the timer does.</summary>
-    Private Sub CheckNow()
-        Until(Function() Not main.checkworker.IsBusy)
-        main.MentésToolStripMenuItem1.PerformClick()
-        Until(Function() Not main.checkworker.IsBusy)
-        Until(Function() False, 2)
-    End Sub
-
     Private Sub WatchWithUpload(ByVal watched As String, ByVal location As String, ByVal recipients As String)
-        ChooseFile(watched)
-        Answer(Of figyel)(Sub(f)
-                              f.CheckBox1.Checked = False
-                              f.CheckBox3.Checked = True
-                              f.TextBox1.Text = location
-                              f.TextBox6.Text = recipients
-                              f.TextBox5.Text = "Üdv"
-                              f.OK_Button.PerformClick()
-                          End Sub)
-        main.LinkLabel1.PerformClick()
+        AddFile(main, watched, Sub(f)
+                                   f.CheckBox1.Checked = False
+                                   f.CheckBox3.Checked = True
+                                   f.TextBox1.Text = location
+                                   f.TextBox6.Text = recipients
+                                   f.TextBox5.Text = "Üdv"
+                               End Sub)
     End Sub
-
-    Private Function Text(ByVal path As String) As String
-        Return If(File.Exists(path), File.ReadAllText(path), "")
-    End Function
 
     <Fact>
     Public Sub FtpChangeReachesTheRecipient_WhoAcceptsIt_AndByRuleTheNextOne()
-        Dim lists = Path.Combine(ftpRoot, group), uploads = Path.Combine(ftpRoot, group & "up")
+        Dim lists = Path.Combine(FtpRoot, group), uploads = Path.Combine(FtpRoot, group & "up")
         Directory.CreateDirectory(lists)
         Directory.CreateDirectory(uploads)
-        SetGroup(Ftp & group & "/")
-        BeComputer("gepb")
-        CheckNow()
+        SetGroup(main, Ftp & group & "/")
+        BeComputer(main, "gepb")
+        CheckNow(main)
         Assert.True(File.Exists(Path.Combine(lists, "GEPBcomputer.txt")))
 
-        BeComputer("gepa")
+        BeComputer(main, "gepa")
         Dim watched = Path.Combine(dir, "jelentes.txt")
         File.WriteAllText(watched, "v1")
         WatchWithUpload(watched, Ftp & group & "up/", "gepb;")
@@ -79,8 +44,8 @@ Public Class GroupTests
         Assert.Equal("v2", File.ReadAllText(Path.Combine(uploads, "jelentes.txt")))
         Assert.Contains("Üdv|" & Ftp & group & "up/jelentes.txt|", Text(Path.Combine(lists, "GEPBcomputer.txt")))
 
-        BeComputer("gepb")
-        CheckNow()
+        BeComputer(main, "gepb")
+        CheckNow(main)
         Dim accept = Forms.accept
         Assert.True(accept.Visible)
         Assert.Equal({"jelentes.txt"}, accept.ListBox1.Items.Cast(Of String)())
@@ -94,25 +59,25 @@ Public Class GroupTests
         Assert.Equal("v2", Text(target))
         Assert.DoesNotContain("jelentes.txt", Text(Path.Combine(lists, "GEPBcomputer.txt")))
 
-        BeComputer("gepa")
+        BeComputer(main, "gepa")
         File.WriteAllText(watched, "v3")
         Assert.True(Until(Function() Text(Path.Combine(lists, "GEPBcomputer.txt")).Contains("jelentes.txt|")))
         accept.Hide()
-        BeComputer("gepb")
-        CheckNow()
+        BeComputer(main, "gepb")
+        CheckNow(main)
         Assert.True(Until(Function() Text(target) = "v3"))
         Assert.False(accept.Visible)
     End Sub
 
     <Fact>
     Public Sub RejectingRemovesTheRecord()
-        Dim lists = Path.Combine(ftpRoot, group)
+        Dim lists = Path.Combine(FtpRoot, group)
         Directory.CreateDirectory(lists)
         File.WriteAllText(Path.Combine(lists, "GEPBcomputer.txt"),
             "a|" & Ftp & "x/egy.txt|2026.12.15. 10:00:00|GEPA|/tmp/egy.txt|False|b|" & Ftp & "x/ketto.txt|2026.12.15. 10:00:00|GEPA|/tmp/ketto.txt|False|")
-        SetGroup(Ftp & group & "/")
-        BeComputer("gepb")
-        CheckNow()
+        SetGroup(main, Ftp & group & "/")
+        BeComputer(main, "gepb")
+        CheckNow(main)
         Dim accept = Forms.accept
         Assert.Equal({"egy.txt", "ketto.txt"}, accept.ListBox1.Items.Cast(Of String)())
         accept.ListBox1.SelectedIndex = 0
@@ -126,19 +91,15 @@ Public Class GroupTests
 
     <Fact>
     Public Sub SftpCountGoesDownAndTheLastFetchDeletesTheFile()
-        Dim lists = SftpHome & group, uploads = SftpHome & group & "up"
-        For Each d In {lists, uploads}
-            Directory.CreateDirectory(d)
-            Process.Start("chown", "bmtest " & d).WaitForExit()
-        Next
-        SetGroup("sftp://" & Sftp & group & "/")
-        BeComputer("gepb")
-        CheckNow()
-        BeComputer("gepc")
-        CheckNow()
+        Dim lists = NewSftpFolder(group), uploads = NewSftpFolder(group & "up")
+        SetGroup(main, "sftp://" & Sftp & group & "/")
+        BeComputer(main, "gepb")
+        CheckNow(main)
+        BeComputer(main, "gepc")
+        CheckNow(main)
         Assert.True(File.Exists(Path.Combine(lists, "GEPCcomputer.txt")))
 
-        BeComputer("gepa")
+        BeComputer(main, "gepa")
         Dim watched = Path.Combine(dir, "terv.txt")
         File.WriteAllText(watched, "v1")
         WatchWithUpload(watched, Sftp & group & "up/", "gepb;gepc;")
@@ -148,8 +109,8 @@ Public Class GroupTests
 
         Dim accept = Forms.accept
         For Each computer In {"gepb", "gepc"}
-            BeComputer(computer)
-            CheckNow()
+            BeComputer(main, computer)
+            CheckNow(main)
             Assert.Equal({"terv.txt"}, accept.ListBox1.Items.Cast(Of String)())
             Dim target = Path.Combine(NewFolder(), "terv.txt")
             accept.ListBox1.SelectedIndex = 0

@@ -137,4 +137,70 @@ Friend Module Ui
         IO.Directory.CreateDirectory(folder)
         Return folder
     End Function
+    ''' <summary>Adds a watched file through the file group's add button and figyel.</summary>
+    Public Sub AddFile(ByVal main As Form1, ByVal watched As String, ByVal options As Action(Of figyel))
+        ChooseFile(watched)
+        Answer(Of figyel)(Sub(f)
+                              options(f)
+                              f.OK_Button.PerformClick()
+                          End Sub)
+        main.LinkLabel1.PerformClick()
+    End Sub
+
+    ''' <summary>Adds a watched folder through the folder group's add button and figyel.</summary>
+    Public Sub AddFolder(ByVal main As Form1, ByVal folder As String, ByVal options As Action(Of figyel))
+        ChooseFolder(main.FolderBrowserDialog1, folder)
+        Answer(Of figyel)(Sub(f)
+                              options(f)
+                              f.OK_Button.PerformClick()
+                          End Sub)
+        main.LinkLabel7.PerformClick()
+    End Sub
+
+    ''' <summary>Sets the group location in the settings.</summary>
+    Public Sub SetGroup(ByVal main As Form1, ByVal location As String)
+        Answer(Of Form2)(Sub(f)
+                             f.TextBox1.Text = location
+                             f.OK_Button.PerformClick()
+                         End Sub)
+        main.LinkLabel5.PerformClick()
+    End Sub
+
+    ''' <summary>Sets this computer's name.</summary>
+    Public Sub BeComputer(ByVal main As Form1, ByVal name As String)
+        Answer(Of uname)(Sub(u)
+                             u.TextBox1.Text = name
+                             u.OK_Button.PerformClick()
+                         End Sub)
+        main.LinkLabel15.PerformClick()
+    End Sub
+
+    ''' <summary>The "Mentés" menu item: reads this computer's list, as the timer does.</summary>
+    Public Sub CheckNow(ByVal main As Form1)
+        Until(Function() Not main.checkworker.IsBusy)
+        main.MentésToolStripMenuItem1.PerformClick()
+        Until(Function() Not main.checkworker.IsBusy)
+        Until(Function() False, 2)
+    End Sub
+
+    Public Function Text(ByVal path As String) As String
+        Return If(IO.File.Exists(path), IO.File.ReadAllText(path), "")
+    End Function
+
+    ''' <summary>The FTP server tests/run starts (anonymous, on 127.0.0.1:2121) and its folder.</summary>
+    Public Const Ftp As String = "ftp://127.0.0.1:2121/"
+    Public ReadOnly Property FtpRoot As String
+        Get
+            Return Environment.GetEnvironmentVariable("BM_FTP_ROOT")
+        End Get
+    End Property
+
+    ''' <summary>A new folder on the SFTP server tests/run starts (user bmtest), as a location.</summary>
+    Public Const Sftp As String = "bmtest:bmpass@127.0.0.1/"
+    Public Function NewSftpFolder(ByVal name As String) As String
+        Dim folder = "/home/bmtest/" & name
+        IO.Directory.CreateDirectory(folder)
+        Process.Start("chown", "bmtest " & folder).WaitForExit()
+        Return folder
+    End Function
 End Module

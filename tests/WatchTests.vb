@@ -12,24 +12,6 @@ Public Class WatchTests
         StopProgram(main)
     End Sub
 
-    Private Sub AddFile(ByVal watched As String, ByVal options As Action(Of figyel))
-        ChooseFile(watched)
-        Answer(Of figyel)(Sub(f)
-                              options(f)
-                              f.OK_Button.PerformClick()
-                          End Sub)
-        main.LinkLabel1.PerformClick()
-    End Sub
-
-    Private Sub AddFolder(ByVal folder As String, ByVal options As Action(Of figyel))
-        ChooseFolder(main.FolderBrowserDialog1, folder)
-        Answer(Of figyel)(Sub(f)
-                              options(f)
-                              f.OK_Button.PerformClick()
-                          End Sub)
-        main.LinkLabel7.PerformClick()
-    End Sub
-
     Private Function Appears(ByVal ParamArray parts As String()) As Boolean
         Return Until(Function() File.Exists(Path.Combine(parts)))
     End Function
@@ -38,7 +20,7 @@ Public Class WatchTests
     Public Sub NumberedBackupsBesideAFile_StopWhenTheEntryIsRemoved()
         Dim watched = Path.Combine(dir, "report.txt")
         IO.File.WriteAllText(watched, "v1")
-        AddFile(watched, Sub(f) f.CheckBox1.Checked = True)
+        AddFile(main, watched, Sub(f) f.CheckBox1.Checked = True)
         Assert.Equal("report.txt", main.ListBox3.Items(0))
 
         IO.File.WriteAllText(watched, "v2")
@@ -58,7 +40,7 @@ Public Class WatchTests
 
     <Fact>
     Public Sub NumberedBackupsOfAFileInAWatchedFolder()
-        AddFolder(dir, Sub(f) f.CheckBox1.Checked = True)
+        AddFolder(main, dir, Sub(f) f.CheckBox1.Checked = True)
         Assert.Equal(dir, main.ListBox2.Items(0))
         IO.File.WriteAllText(Path.Combine(dir, "notes.txt"), "v1")
         Assert.True(Appears(dir, "notes_b0.txt"))
@@ -70,7 +52,7 @@ Public Class WatchTests
     Public Sub BackupFolderAndMirrorFolder()
         Dim backups = NewFolder(), mirror = NewFolder(), watched = Path.Combine(dir, "plan.txt")
         IO.File.WriteAllText(watched, "v1")
-        AddFile(watched, Sub(f)
+        AddFile(main, watched, Sub(f)
                           f.CheckBox1.Checked = True
                           ChooseFolder(f.FolderBrowserDialog1, backups)
                           f.Button1.PerformClick()
@@ -88,7 +70,7 @@ Public Class WatchTests
     <Fact>
     Public Sub FolderFilterCopiesOnlyTheChosenExtension()
         Dim mirror = NewFolder()
-        AddFolder(dir, Sub(f)
+        AddFolder(main, dir, Sub(f)
                            f.CheckBox2.Checked = True
                            f.Label3.Text = mirror
                            Answer(Of FileFilterForm)(Sub(k)
@@ -108,7 +90,7 @@ Public Class WatchTests
     Public Sub ModifyShowsTheSavedOptionsAndCancelKeepsThem()
         Dim watched = Path.Combine(dir, "a.txt")
         IO.File.WriteAllText(watched, "v1")
-        AddFile(watched, Sub(f)
+        AddFile(main, watched, Sub(f)
                           f.CheckBox3.Checked = True
                           f.TextBox1.Text = "ftp://127.0.0.1/x/"
                           f.TextBox6.Text = "GEP2;"
