@@ -71,8 +71,9 @@ Partial Public Class Form1
     End Sub
     Private Sub checkworker_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles checkworker.DoWork
         check(e.Argument)
-        ' Set only after check returns. The timer polls this flag to pick up the results.
-        checkend = True
+        ' Set only after check returns, and only when it read a list. The timer polls this flag to
+        ' pick up the results.
+        If files IsNot Nothing Then checkend = True
     End Sub
 
     Private Sub checktimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles checktimer.Tick

@@ -193,22 +193,22 @@ errorhandle:
                             accept.ListBox1.SelectedIndex = filesod - 1
                             If LastStatus.Substring(0, InStr(LastStatus, "|") - 1) = "" Then
                                 If My.Computer.FileSystem.FileExists(accept.Label7.Text) Then If DateTime.Compare(FileDateTime(accept.Label7.Text), Convert.ToDateTime(accept.times(filesod))) = 1 Then If MsgBox("A letöltés célján már létezik egy olyan fájl, ami később lett módosítva, mint amit most le szeretne tölteni. Mindenképpen felül szeretné írni a fájlt?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Fájlküldés") = MsgBoxResult.No Then GoTo Dsz
-                                accept.letolt2(accept.files(filesod), accept.Label7.Text, accept.compress(filesod))
+                                accept.letolt2(filesod, accept.Label7.Text, accept.compress(filesod))
                                 sorszam += 1
 Dsz:
                             Else
                                 If My.Computer.FileSystem.FileExists(LastStatus.Substring(0, InStr(LastStatus, "|") - 1)) Then If DateTime.Compare(FileDateTime(LastStatus.Substring(0, InStr(LastStatus, "|") - 1)), Convert.ToDateTime(accept.times(filesod))) = 1 Then If MsgBox("A letöltés célján már létezik egy olyan fájl, ami később lett módosítva, mint amit most le szeretne tölteni. Mindenképpen felül szeretné írni a fájlt?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Fájlküldés") = MsgBoxResult.No Then GoTo Dsz2
-                                accept.letolt2(accept.files(filesod), LastStatus.Substring(0, InStr(LastStatus, "|") - 1), accept.compress(filesod))
+                                accept.letolt2(filesod, LastStatus.Substring(0, InStr(LastStatus, "|") - 1), accept.compress(filesod))
                                 sorszam += 1
 Dsz2:
                             End If
+                            accept.ListBox1.Items.RemoveAt(filesod - 1)
                             accept.files.Remove(filesod)
                             accept.senders.Remove(filesod)
                             accept.times.Remove(filesod)
                             accept.forras.Remove(filesod)
                             accept.msg.Remove(filesod)
                             accept.compress.Remove(filesod)
-                            accept.ListBox1.Items.Remove(filesod)
                             GoTo Dsz3
                         Else
                             forrasout = ""
@@ -230,13 +230,13 @@ Dsz2:
                                     accept.letolt(accept.files(filesod), combined, accept.compress(filesod), filesod)
                                     sorszam += 1
 Dsz4:
+                                    accept.ListBox1.Items.RemoveAt(filesod - 1)
                                     accept.files.Remove(filesod)
                                     accept.senders.Remove(filesod)
                                     accept.times.Remove(filesod)
                                     accept.forras.Remove(filesod)
                                     accept.msg.Remove(filesod)
                                     accept.compress.Remove(filesod)
-                                    accept.ListBox1.Items.Remove(filesod)
                                     GoTo Dsz3
                                 End If
                             End While
@@ -247,7 +247,6 @@ Dsz3:
                     If sorszam > 0 Then talca.ShowBalloonTip(5000, Me.Text, sorszam & " fájl automatikusan le lett töltve.", ToolTipIcon.Info)
                 End If
             End If
-            MsgBox("get files")
             If accept.ListBox1.Items.Count > 0 Then accept.Show()
         End If
         LastStatus = ""

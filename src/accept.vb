@@ -77,7 +77,7 @@ Public Class accept
                         End If
                     End If
                 End If
-                letolt(files(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1), Label7.Text, CBool(compress(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)), i)
+                letolt(files(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1), Label7.Text, CBool(compress(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)), ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
                 Dim ext As String = Label7.Text
                 Dim larr As Byte = 0
                 While InStr(ext, ".") <> 0
@@ -107,7 +107,7 @@ kov:
                         End If
                     End If
                 End If
-                letolt(files(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1), SaveFileDialog1.FileName, CBool(compress(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)), i)
+                letolt(files(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1), SaveFileDialog1.FileName, CBool(compress(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)), ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
 kov2:
             End If
             files.Remove(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
@@ -318,10 +318,12 @@ naha:
     End Sub
     Public Sub letolt2(ByVal i As Integer, ByVal hova As String, ByVal compress As Boolean)
         On Error GoTo intermedier
-        If Form1.pendingdownloads = "" Then
+        ' Recorded before asking: BackgroundWorker1 reads the record as soon as the file arrives.
+        Dim elso As Boolean = Form1.pendingdownloads = ""
+        Form1.pendingdownloads = Form1.pendingdownloads & i & "|" & hova & "|" & compress & "|"
+        If elso Then
             Form1.ClientSocket.Send(Encoding.UTF8.GetBytes("receive" & i & "|"))
         End If
-        Form1.pendingdownloads = Form1.pendingdownloads & i & "|" & hova & "|" & compress & "|"
         Exit Sub
 intermedier:
         MsgBox("A letöltés megszakadt.", MsgBoxStyle.Critical, "Letöltés")

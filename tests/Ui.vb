@@ -9,7 +9,8 @@ Friend Module Ui
     Private ReadOnly steps As New Queue(Of Tuple(Of Func(Of Form, Boolean), Action(Of Form)))
     Private lastTarget As Form
     Private lastHidden As Boolean
-    Private WithEvents stepTimer As Timer
+    ' A WinForms timer ticks only on the thread that made it, and tests may run on other threads.
+    <ThreadStatic> Private stepTimer As Timer
 
     Public ReadOnly Property Forms As Global.Backup_Maker.My.MyProject.MyForms
         Get
@@ -36,7 +37,10 @@ Friend Module Ui
     Public Sub Answer(ByVal matches As Func(Of Form, Boolean), ByVal act As Action(Of Form))
         If lastTarget IsNot Nothing AndAlso Not lastTarget.Visible Then lastHidden = True
         steps.Enqueue(Tuple.Create(matches, act))
-        If stepTimer Is Nothing Then stepTimer = New Timer With {.Interval = 100}
+        If stepTimer Is Nothing Then
+            stepTimer = New Timer With {.Interval = 100}
+            AddHandler stepTimer.Tick, AddressOf stepTimer_Tick
+        End If
         stepTimer.Start()
     End Sub
 
@@ -47,7 +51,7 @@ Friend Module Ui
         End Get
     End Property
 
-    Private Sub stepTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles stepTimer.Tick
+    Private Sub stepTimer_Tick(ByVal sender As Object, ByVal e As EventArgs)
         If lastTarget IsNot Nothing AndAlso Not lastTarget.Visible Then lastHidden = True
         If steps.Count = 0 Then stepTimer.Stop() : Exit Sub
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
@@ -94,7 +98,7 @@ Friend Module Ui
     ''' <summary>The program's folder, where the program keeps its files (Form1.hovament).</summary>
     Public ReadOnly Property ProgramFolder As String
         Get
-            Return IO.Path.GetDirectoryName(GetType(Form1).Assembly.Location)
+            Return AppDomain.CurrentDomain.BaseDirectory
         End Get
     End Property
 
@@ -110,7 +114,6 @@ Friend Module Ui
         For Each p As PropertyInfo In GetType(Global.Backup_Maker.My.MyProject.MyForms).GetProperties()
             If p.CanWrite AndAlso p.Name <> "Form1" Then p.SetValue(Forms, Nothing)
         Next
-        steps.Clear()
         lastTarget = Nothing
         Dim main = Forms.Form1
         main.Show()
@@ -120,6 +123,7 @@ Friend Module Ui
 
     ''' <summary>Stops the watchers of the main window, so nothing of a test outlives it.</summary>
     Public Sub StopProgram(ByVal main As Form1)
+        steps.Clear()
         For Each w In Watchers(main, "filefswatchers").Concat(main.mappafswatchers)
             w.EnableRaisingEvents = False
         Next
