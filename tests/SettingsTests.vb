@@ -29,35 +29,25 @@ Public Class SettingsTests
     Public Sub EverythingSetComesBackAtStartAndIsWatched()
         Dim watched = Path.Combine(dir, "a.txt"), folder = NewFolder()
         IO.File.WriteAllText(watched, "v1")
-        ChooseFile(watched)
-        Answer(Of figyel)(Sub(f)
-                              f.CheckBox1.Checked = True
-                              f.TextBox6.Text = "GEP2;"
-                              f.OK_Button.PerformClick()
-                          End Sub)
-        main.LinkLabel1.PerformClick()
-        ChooseFolder(main.FolderBrowserDialog1, folder)
-        Answer(Of figyel)(Sub(f)
-                              f.CheckBox1.Checked = False
-                              f.CheckBox6.Checked = True
-                              Answer(Of FileFilterForm)(Sub(k)
-                                                            k.TextBox1.Text = "doc"
-                                                            k.Button1.PerformClick()
-                                                            k.OK_Button.PerformClick()
-                                                        End Sub)
-                              f.CheckBox4.Checked = True
-                              f.OK_Button.PerformClick()
-                          End Sub)
-        main.LinkLabel7.PerformClick()
+        AddFile(main, watched, Sub(f)
+                                   f.CheckBox1.Checked = True
+                                   f.TextBox6.Text = "GEP2;"
+                               End Sub)
+        AddFolder(main, folder, Sub(f)
+                                    f.CheckBox1.Checked = False
+                                    f.CheckBox6.Checked = True
+                                    Answer(Of FileFilterForm)(Sub(k)
+                                                                  k.TextBox1.Text = "doc"
+                                                                  k.Button1.PerformClick()
+                                                                  k.OK_Button.PerformClick()
+                                                              End Sub)
+                                    f.CheckBox4.Checked = True
+                                End Sub)
         Settings(Sub(f)
                      f.TextBox1.Text = "ftp://127.0.0.1:2121/csoport/"
                      f.CheckBox1.Checked = True
                  End Sub)
-        Answer(Of uname)(Sub(u)
-                             u.TextBox1.Text = "gep1"
-                             u.OK_Button.PerformClick()
-                         End Sub)
-        main.LinkLabel15.PerformClick()
+        BeComputer(main, "gep1")
         Assert.True(Answered)
         Dim fileEntry = main._fileEntries.Items(0), folderEntry = main._folderEntries.Items(0)
 
