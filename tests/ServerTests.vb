@@ -11,12 +11,11 @@ Public Class ServerTests
     Private ReadOnly main As Form1 = StartProgram()
     Private computerA As Process
 
-    ''' <summary>
-    ''' Ending the server ends B's connection: B's receiving worker, blocked in Receive, would
-    ''' otherwise hold the runner at exit (closing the socket here does not wake it).
-    ''' </summary>
+    ''' <summary>Closing B's connection ends its receiving worker, so it outlives neither the test nor the runner.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         If computerA IsNot Nothing AndAlso Not computerA.HasExited Then computerA.Kill()
+        If main.ClientSocket IsNot Nothing Then main.ClientSocket.Close()
+        Until(Function() Not main.BackgroundWorker1.IsBusy, 10)
         server.Kill()
         StopProgram(main)
     End Sub
@@ -33,14 +32,19 @@ Public Class ServerTests
         Return Process.Start(New ProcessStartInfo("mono", "BackupMaker.exe") With {.WorkingDirectory = folder, .UseShellExecute = False})
     End Function
 
-    <Fact(Skip:="Its checks pass here, but afterwards the runner stalls: B's receiving worker stays blocked in a native Receive that neither closing the socket nor ending the server releases under this sandbox.")>
+    <Fact>
     Public Sub AChangeReachesBAsPending_AndFogadasFetchesIt()
         Answer(Of Form2)(Sub(f)
                              f.TextBox2.Text = Address
                              f.OK_Button.PerformClick()
                          End Sub)
         main.LinkLabel5.PerformClick()
+        ' B's receiving worker starts under the window's context, as in the program: under xunit's
+        ' context the runner would wait for that never-ending worker as for an async test.
+        Dim testContext = Threading.SynchronizationContext.Current
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         BeComputer(main, "gepb")
+        Threading.SynchronizationContext.SetSynchronizationContext(testContext)
         Assert.True(main.server)
 
         Dim watched = Path.Combine(NewFolder(), "hirek.txt")
@@ -67,5 +71,12 @@ Public Class ServerTests
         accept.Button1.PerformClick()
         Assert.True(Until(Function() Text(target) = sent))
         Assert.Contains(watched & "|GEPA|" & target & "|", Text(Path.Combine(ProgramFolder, "accept.sav")))
+
+        ' By the saved rule the next change is fetched without asking.
+        accept.Hide()
+        Until(Function() False, 2)
+        File.WriteAllText(watched, "v2")
+        Assert.True(Until(Function() Text(target) = "v2"))
+        Assert.False(accept.Visible)
     End Sub
 End Class
