@@ -51,11 +51,7 @@ Public Class GroupTests
         Assert.Equal({"jelentes.txt"}, accept.ListBox1.Items.Cast(Of String)())
         Assert.Equal("GEPA", accept.Label5.Text)
         Dim target = Path.Combine(NewFolder(), "kapott.txt")
-        accept.ListBox1.SelectedIndex = 0
-        accept.CheckBox1.Checked = False
-        accept.CheckBox2.Checked = True
-        ChooseFile(target)
-        accept.Button1.PerformClick()
+        AcceptFirstInto(accept, target)
         Assert.Equal("v2", Text(target))
         Assert.DoesNotContain("jelentes.txt", Text(Path.Combine(lists, "GEPBcomputer.txt")))
 

@@ -64,11 +64,7 @@ Public Class ServerTests
         Assert.Equal(watched, accept.forras(1))
 
         Dim target = Path.Combine(NewFolder(), "hirek.txt")
-        accept.ListBox1.SelectedIndex = 0
-        accept.CheckBox1.Checked = False
-        accept.CheckBox2.Checked = True
-        ChooseFile(target)
-        accept.Button1.PerformClick()
+        AcceptFirstInto(accept, target)
         Assert.True(Until(Function() Text(target) = sent))
         Assert.Contains(watched & "|GEPA|" & target & "|", Text(Path.Combine(ProgramFolder, "accept.sav")))
 

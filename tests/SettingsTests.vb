@@ -36,11 +36,7 @@ Public Class SettingsTests
         AddFolder(main, folder, Sub(f)
                                     f.CheckBox1.Checked = False
                                     f.CheckBox6.Checked = True
-                                    Answer(Of FileFilterForm)(Sub(k)
-                                                                  k.TextBox1.Text = "doc"
-                                                                  k.Button1.PerformClick()
-                                                                  k.OK_Button.PerformClick()
-                                                              End Sub)
+                                    FilterTo("doc")
                                     f.CheckBox4.Checked = True
                                 End Sub)
         Settings(Sub(f)

@@ -161,6 +161,24 @@ Friend Module Ui
         main.LinkLabel7.PerformClick()
     End Sub
 
+    ''' <summary>The extension filter that ticking figyel's CheckBox4 opens: lets only this extension through.</summary>
+    Public Sub FilterTo(ByVal extension As String)
+        Answer(Of FileFilterForm)(Sub(k)
+                                      k.TextBox1.Text = extension
+                                      k.Button1.PerformClick()
+                                      k.OK_Button.PerformClick()
+                                  End Sub)
+    End Sub
+
+    ''' <summary>Fogadás of accept's first file into a file chosen in the dialog, saving the rule.</summary>
+    Public Sub AcceptFirstInto(ByVal accept As accept, ByVal target As String)
+        accept.ListBox1.SelectedIndex = 0
+        accept.CheckBox1.Checked = False
+        accept.CheckBox2.Checked = True
+        ChooseFile(target)
+        accept.Button1.PerformClick()
+    End Sub
+
     ''' <summary>Sets the group location in the settings.</summary>
     Public Sub SetGroup(ByVal main As Form1, ByVal location As String)
         Answer(Of Form2)(Sub(f)

@@ -73,11 +73,7 @@ Public Class WatchTests
         AddFolder(main, dir, Sub(f)
                            f.CheckBox2.Checked = True
                            f.Label3.Text = mirror
-                           Answer(Of FileFilterForm)(Sub(k)
-                                                         k.TextBox1.Text = "txt"
-                                                         k.Button1.PerformClick()
-                                                         k.OK_Button.PerformClick()
-                                                     End Sub)
+                           FilterTo("txt")
                            f.CheckBox4.Checked = True
                        End Sub)
         IO.File.WriteAllText(Path.Combine(dir, "skip.log"), "log")
