@@ -137,9 +137,9 @@ Partial Public Class Form1
                         ' the source path. The shortest matching prefix wins.
                         Dim emp As String = forras(asi)
                         Dim emp_inter As String = ""
-                        While InStr(emp, "\") <> 0
-                            emp_inter += emp.Substring(0, InStr(emp, "\"))
-                            emp = emp.Substring(InStr(emp, "\"))
+                        While InStr(emp, IO.Path.DirectorySeparatorChar) <> 0
+                            emp_inter += emp.Substring(0, InStr(emp, IO.Path.DirectorySeparatorChar))
+                            emp = emp.Substring(InStr(emp, IO.Path.DirectorySeparatorChar))
                             ' The leading "|" lets the prefix match only at the start of a field.
                             If InStr("|" & asd, "|" & emp_inter & "|" & senders(asi) & "|") > 0 Then
                                 fut = True
@@ -147,7 +147,7 @@ Partial Public Class Form1
                                 Dim celmappa As String = asd.Substring(0, InStr(asd, "|") - 1)
                                 ' For example, source C:\Docs\a\b.txt with rule
                                 ' C:\Docs\|bob|D:\In| gives D:\In\a\b.txt.
-                                Dim cel As String = celmappa + "\" + forras(asi).ToString.Substring(Len(emp_inter))
+                                Dim cel As String = celmappa + IO.Path.DirectorySeparatorChar + forras(asi).ToString.Substring(Len(emp_inter))
                                 ' Rejects targets that ".." segments would move outside the rule's
                                 ' folder. Such an entry is still removed from the list.
                                 If IsInsideFolder(celmappa, cel) AndAlso Not (My.Computer.FileSystem.FileExists(cel) AndAlso

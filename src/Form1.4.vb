@@ -124,9 +124,9 @@ Partial Public Class Form1
                     Else
                         Dim wait As String = forras(vmi)
                         Dim wait2 As String = ""
-                        While wait.Contains("\")
-                            wait2 = wait2 + wait.Substring(0, InStr(wait, "\"))
-                            wait = wait.Substring(InStr(wait, "\"))
+                        While wait.Contains(IO.Path.DirectorySeparatorChar)
+                            wait2 = wait2 + wait.Substring(0, InStr(wait, IO.Path.DirectorySeparatorChar))
+                            wait = wait.Substring(InStr(wait, IO.Path.DirectorySeparatorChar))
                             ' Tries each folder prefix of the source path, shortest first. For
                             ' C:\a\b\f.txt that is C:\, then C:\a\, then C:\a\b\. The leading "|"
                             ' only matches an accept.sav entry that starts exactly at a field
@@ -137,7 +137,7 @@ Partial Public Class Form1
                                 ' The part of the source path below the matched prefix is
                                 ' re-rooted under the saved folder. For example, prefix C:\a\ with
                                 ' folder D:\in turns C:\a\b\f.txt into D:\in\b\f.txt.
-                                Dim counte As String = celmappa + "\" + forras(vmi).ToString.Substring(Len(wait2))
+                                Dim counte As String = celmappa + IO.Path.DirectorySeparatorChar + forras(vmi).ToString.Substring(Len(wait2))
                                 ' If the built path resolves outside the saved folder, for example
                                 ' through "..", the record is left in the list untouched.
                                 If Not mappanbelul(celmappa, counte) Then Exit While
@@ -205,10 +205,10 @@ hiba:
 
     Private Shared Function mappanbelul(ByVal mappa As String, ByVal utvonal As String) As Boolean
         Try
-            ' The trailing "\" stops D:\in from matching D:\inbox\x. An empty folder is resolved
+            ' The trailing separator stops D:\in from matching D:\inbox\x. An empty folder is resolved
             ' as "\", the root of the current drive. Any path GetFullPath rejects counts as
             ' outside.
-            Dim alap As String = System.IO.Path.GetFullPath(If(mappa = "", "\", mappa)).TrimEnd("\"c) & "\"
+            Dim alap As String = System.IO.Path.GetFullPath(If(mappa = "", "\", mappa)).TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar
             Return System.IO.Path.GetFullPath(utvonal).StartsWith(alap, StringComparison.OrdinalIgnoreCase)
         Catch ex As Exception
             Return False
@@ -253,7 +253,7 @@ hiba:
                 If OpenFileDialog1.FileName = "" Then Exit Sub
                 forras = OpenFileDialog1.FileName
                 cel = InputBox("Fájl feltöltési célja (távoli mappa neve):")
-                com = InputBox("Távoli számítógép neve:")
+                com = InputBox("Távoli számítógép neve:").TrimEnd(";"c) & ";"
                 msg = InputBox("Üzenete a távoli számítógépnek:")
             End If
             Dim fileneve As String = forras
@@ -303,7 +303,7 @@ hiba:
                 If OpenFileDialog1.FileName = "" Then Exit Sub
                 forras = OpenFileDialog1.FileName
                 cel = InputBox("Fájl feltöltési célja (távoli mappa neve):")
-                com = InputBox("Távoli számítógép neve:")
+                com = InputBox("Távoli számítógép neve:").TrimEnd(";"c) & ";"
                 msg = InputBox("Üzenete a távoli számítógépnek:")
             End If
             Dim fileneve As String = forras

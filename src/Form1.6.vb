@@ -82,12 +82,12 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Removes characters from the end up to the last backslash and drops the backslash too.
-    ''' "C:\a\b.txt" gives "C:\a". Without a backslash it returns "".
+    ''' Removes characters from the end up to the last directory separator and drops it too.
+    ''' "C:\a\b.txt" gives "C:\a". Without a separator it returns "".
     ''' </summary>
     Private Function dir_(ByVal filename As String)
         Do Until filename = ""
-            If filename.Substring(Len(filename) - 1) = "\" Then
+            If filename.Substring(Len(filename) - 1) = IO.Path.DirectorySeparatorChar Then
                 Return filename.Substring(0, Len(filename) - 1)
             Else
                 filename = filename.Substring(0, Len(filename) - 1)

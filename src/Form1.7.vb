@@ -90,7 +90,9 @@ Partial Public Class Form1
                     Dim myDirectoryFiles As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
                     myDirectoryFiles = My.Computer.FileSystem.GetFiles(ListBox2.SelectedItems.Item(i), FileIO.SearchOption.SearchAllSubDirectories)
                     Dim j As Integer
+                    Dim fstipusf As String = fstipuse
                     For j = 0 To myDirectoryFiles.Count - 1
+                        fstipuse = fstipusf
                         fncopy = myDirectoryFiles.Item(j)
                         Do Until InStr(fncopy, IO.Path.DirectorySeparatorChar) = 0
                             fncopy = fncopy.Substring(InStr(fncopy, IO.Path.DirectorySeparatorChar))

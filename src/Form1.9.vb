@@ -211,7 +211,7 @@ Partial Public Class Form1
             ' The path relative to the watched folder is appended to the mirror folder: "C:\Work"
             ' with "C:\Work\sub\a.txt" gives "D:\Mirror\sub\a.txt". A drive root such as "C:\"
             ' leaves no leading "\", so one is inserted.
-            If f.ToString.Substring(Len(mappa)).StartsWith("\") Then
+            If f.ToString.Substring(Len(mappa)).StartsWith(IO.Path.DirectorySeparatorChar) Then
                 ' The target directory is created first when missing, so FileCopy has a folder to
                 ' write into.
                 If My.Computer.FileSystem.DirectoryExists(dir_(currentitem.Substring(0, InStr(currentitem, "|") - 1) & f.ToString.Substring(Len(mappa)))) = False Then FileSystem.MkDir(dir_(currentitem.Substring(0, InStr(currentitem, "|") - 1) & f.ToString.Substring(Len(mappa))))

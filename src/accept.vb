@@ -26,7 +26,7 @@ Public Class accept
                 Exit Sub
             End If
         End If
-        If files(ListBox1.SelectedIndex + 1).ToString.Substring(0, 6) = "ftp://" Then
+        If files(ListBox1.SelectedIndex + 1).ToString.StartsWith("ftp://") Then
             Dim akt As String = files(ListBox1.SelectedIndex + 1).ToString.Substring(Len("ftp://"))
             If InStr(akt, ":") > 0 And InStr(akt, "@") > 0 Then
                 akt = "ftp://" + akt.Substring(0, InStr(akt, ":") - 1) + akt.Substring(InStr(akt, "@") - 1)

@@ -59,13 +59,19 @@ Public Class FormsTests
         Dim mirror = NewFolder(), remote = NewSftpFolder("del" & IO.Path.GetFileName(dir))
         AddFolder(main, dir, Sub(f) EveryKindOfCopy(f, mirror, remote))
         File.WriteAllText(Path.Combine(dir, "lista.txt"), "v1")
+        File.WriteAllText(Path.Combine(dir, "masik.txt"), "v1")
+        Assert.True(Until(Function() File.Exists(Path.Combine(remote, "masik.txt"))))
         main.ListBox2.SelectedIndex = 0
         EachChoiceRemovesJustItsCopies(main.LinkLabel10, Path.Combine(dir, "lista_b0.txt"), Path.Combine(mirror, "lista.txt"), Path.Combine(remote, "lista.txt"))
+        Assert.False(File.Exists(Path.Combine(remote, "masik.txt")))
         Assert.True(File.Exists(Path.Combine(dir, "lista.txt")))
     End Sub
 
-    <Fact>
-    Public Sub AutomataSendsAFileAndTheRecipientsListGainsItsRecord()
+    ''' <summary>With the file field left empty, send asks for the file, then for the location, the recipient and the message.</summary>
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub AutomataSendsAFileAndTheRecipientsListGainsItsRecord(ByVal asked As Boolean)
         Dim group = Path.Combine(FtpRoot, "a" & IO.Path.GetFileName(dir)), uploads = Path.Combine(FtpRoot, "u" & IO.Path.GetFileName(dir))
         Directory.CreateDirectory(group)
         Directory.CreateDirectory(uploads)
@@ -76,10 +82,20 @@ Public Class FormsTests
         File.WriteAllText(sent, "tartalom")
         Answer(Of automata)(Sub(a)
                                 ChooseFile(sent)
-                                a.Button1.PerformClick()
                                 a.TextBox2.Text = Ftp & IO.Path.GetFileName(uploads) & "/"
-                                a.TextBox3.Text = "gepb"
-                                a.TextBox4.Text = "Nézd meg"
+                                If asked Then
+                                    For Each reply In {a.TextBox2.Text, "gepb", "Nézd meg"}
+                                        Answer(Function(f) f.GetType() Is GetType(Form),
+                                               Sub(f)
+                                                   f.Controls.OfType(Of TextBox)().Single().Text = reply
+                                                   f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                               End Sub)
+                                    Next
+                                Else
+                                    a.Button1.PerformClick()
+                                    a.TextBox3.Text = "gepb"
+                                    a.TextBox4.Text = "Nézd meg"
+                                End If
                                 a.OK_Button.PerformClick()
                             End Sub)
         main.LinkLabel14.PerformClick()

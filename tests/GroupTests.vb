@@ -55,13 +55,23 @@ Public Class GroupTests
         Assert.Equal("v2", Text(target))
         Assert.DoesNotContain("jelentes.txt", Text(Path.Combine(lists, "GEPBcomputer.txt")))
 
-        BeComputer(main, "gepa")
-        File.WriteAllText(watched, "v3")
-        Assert.True(Until(Function() Text(Path.Combine(lists, "GEPBcomputer.txt")).Contains("jelentes.txt|")))
-        accept.Hide()
-        BeComputer(main, "gepb")
-        CheckNow(main)
+        Dim changeReachesB = Sub(content As String)
+                                 BeComputer(main, "gepa")
+                                 File.WriteAllText(watched, content)
+                                 Assert.True(Until(Function() Text(Path.Combine(lists, "GEPBcomputer.txt")).Contains("jelentes.txt|")))
+                                 accept.Hide()
+                                 BeComputer(main, "gepb")
+                                 CheckNow(main)
+                             End Sub
+        changeReachesB("v3")
         Assert.True(Until(Function() Text(target) = "v3"))
+        Assert.False(accept.Visible)
+
+        ' A folder rule (source folder|sender|target folder|) puts the file under its target folder.
+        Dim ruleTarget = NewFolder()
+        File.WriteAllText(Path.Combine(ProgramFolder, "accept.sav"), dir & Path.DirectorySeparatorChar & "|GEPA|" & ruleTarget & "|")
+        changeReachesB("v4")
+        Assert.True(Until(Function() Text(Path.Combine(ruleTarget, "jelentes.txt")) = "v4"))
         Assert.False(accept.Visible)
     End Sub
 
@@ -104,18 +114,25 @@ Public Class GroupTests
         Assert.Equal("2", Text(Path.Combine(uploads, "terv.txt.hanyembernekkuldi")))
 
         Dim accept = Forms.accept
-        For Each computer In {"gepb", "gepc"}
-            BeComputer(main, computer)
-            CheckNow(main)
-            Assert.Equal({"terv.txt"}, accept.ListBox1.Items.Cast(Of String)())
-            Dim target = Path.Combine(NewFolder(), "terv.txt")
-            accept.ListBox1.SelectedIndex = 0
-            accept.CheckBox1.Checked = False
-            ChooseFile(target)
-            accept.Button1.PerformClick()
-            Assert.Equal("v2", Text(target))
-            If computer = "gepb" Then Assert.Equal("1", Text(Path.Combine(uploads, "terv.txt.hanyembernekkuldi")))
-        Next
+        BeComputer(main, "gepb")
+        CheckNow(main)
+        Assert.Equal({"terv.txt"}, accept.ListBox1.Items.Cast(Of String)())
+        Dim target = Path.Combine(NewFolder(), "terv.txt")
+        accept.ListBox1.SelectedIndex = 0
+        accept.CheckBox1.Checked = False
+        ChooseFile(target)
+        accept.Button1.PerformClick()
+        Assert.Equal("v2", Text(target))
+        Assert.Equal("1", Text(Path.Combine(uploads, "terv.txt.hanyembernekkuldi")))
+
+        ' GEPC takes it by a folder rule (source folder|sender|target folder|), without accept.
+        Dim ruleTarget = NewFolder()
+        File.WriteAllText(Path.Combine(ProgramFolder, "accept.sav"), dir & Path.DirectorySeparatorChar & "|GEPA|" & ruleTarget & "|")
+        accept.Hide()
+        BeComputer(main, "gepc")
+        CheckNow(main)
+        Assert.True(Until(Function() Text(Path.Combine(ruleTarget, "terv.txt")) = "v2"))
+        Assert.False(accept.Visible)
         Assert.False(File.Exists(Path.Combine(uploads, "terv.txt")))
         Assert.False(File.Exists(Path.Combine(uploads, "terv.txt.hanyembernekkuldi")))
     End Sub

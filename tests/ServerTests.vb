@@ -32,6 +32,7 @@ Public Class ServerTests
         Return Process.Start(New ProcessStartInfo("mono", "BackupMaker.exe") With {.WorkingDirectory = folder, .UseShellExecute = False})
     End Function
 
+    ''' <summary>The name is shorter than six characters, as accept's location test must allow.</summary>
     <Fact>
     Public Sub AChangeReachesBAsPending_AndFogadasFetchesIt()
         Answer(Of Form2)(Sub(f)
@@ -47,7 +48,7 @@ Public Class ServerTests
         Threading.SynchronizationContext.SetSynchronizationContext(testContext)
         Assert.True(main.server)
 
-        Dim watched = Path.Combine(NewFolder(), "hirek.txt")
+        Dim watched = Path.Combine(NewFolder(), "a.txt")
         File.WriteAllText(watched, "v0")
         computerA = StartComputerA(watched)
         Dim accept = Forms.accept
@@ -59,11 +60,11 @@ Public Class ServerTests
             File.WriteAllText(watched, sent)
             If Until(Function() accept.Visible AndAlso accept.ListBox1.Items.Count > 0, 12) Then Exit For
         Next
-        Assert.Equal("hirek.txt", accept.ListBox1.Items(0))
+        Assert.Equal("a.txt", accept.ListBox1.Items(0))
         Assert.Equal("GEPA", accept.senders(1))
         Assert.Equal(watched, accept.forras(1))
 
-        Dim target = Path.Combine(NewFolder(), "hirek.txt")
+        Dim target = Path.Combine(NewFolder(), "a.txt")
         AcceptFirstInto(accept, target)
         Assert.True(Until(Function() Text(target) = sent))
         Assert.Contains(watched & "|GEPA|" & target & "|", Text(Path.Combine(ProgramFolder, "accept.sav")))

@@ -67,12 +67,15 @@ Public Class WatchTests
         Assert.False(IO.File.Exists(Path.Combine(dir, "plan_b0.txt")))
     End Sub
 
+    ''' <summary>A file in a subfolder lands in the same subfolder of the mirror, which is created for it.</summary>
     <Fact>
     Public Sub FolderFilterCopiesOnlyTheChosenExtension()
         Dim mirror = NewFolder()
+        Directory.CreateDirectory(Path.Combine(dir, "sub"))
         AddFolder(main, dir, Sub(f)
                            f.CheckBox2.Checked = True
                            f.Label3.Text = mirror
+                           f.CheckBox6.Checked = True
                            FilterTo("txt")
                            f.CheckBox4.Checked = True
                        End Sub)
@@ -80,6 +83,8 @@ Public Class WatchTests
         IO.File.WriteAllText(Path.Combine(dir, "keep.txt"), "txt")
         Assert.True(Appears(mirror, "keep.txt"))
         Assert.False(Until(Function() File.Exists(Path.Combine(mirror, "skip.log")), 3))
+        IO.File.WriteAllText(Path.Combine(dir, "sub", "b.txt"), "sub")
+        Assert.True(Appears(mirror, "sub", "b.txt"))
     End Sub
 
     <Fact>
