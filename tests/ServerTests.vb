@@ -40,12 +40,7 @@ Public Class ServerTests
                              f.OK_Button.PerformClick()
                          End Sub)
         main.LinkLabel5.PerformClick()
-        ' B's receiving worker starts under the window's context, as in the program: under xunit's
-        ' context the runner would wait for that never-ending worker as for an async test.
-        Dim testContext = Threading.SynchronizationContext.Current
-        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         BeComputer(main, "gepb")
-        Threading.SynchronizationContext.SetSynchronizationContext(testContext)
         Assert.True(main.server)
 
         Dim watched = Path.Combine(NewFolder(), "a.txt")

@@ -20,6 +20,7 @@ Friend Module Ui
 
     ''' <summary>Runs this thread's messages until done() holds or the time is up.</summary>
     Public Function Until(ByVal done As Func(Of Boolean), Optional ByVal seconds As Integer = 30) As Boolean
+        UseWindowContext()
         Dim watch = Stopwatch.StartNew()
         While watch.Elapsed.TotalSeconds < seconds
             Application.DoEvents()
@@ -29,12 +30,24 @@ Friend Module Ui
         Return done()
     End Function
 
+    ''' <summary>
+    ''' Puts the window's context on this thread, as the program runs under it. xunit puts its own
+    ''' back at each test's start and waits at the end for every worker started under it, through
+    ''' this thread's queue, which nobody runs then: the runner would stall.
+    ''' </summary>
+    Private Sub UseWindowContext()
+        If Not TypeOf Threading.SynchronizationContext.Current Is WindowsFormsSynchronizationContext Then
+            Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        End If
+    End Sub
+
     ''' <summary>Queues an answer for the next modal window of type T.</summary>
     Public Sub Answer(Of T As Form)(ByVal act As Action(Of T))
         Answer(Function(f) TypeOf f Is T, Sub(f) act(CType(f, T)))
     End Sub
 
     Public Sub Answer(ByVal matches As Func(Of Form, Boolean), ByVal act As Action(Of Form))
+        UseWindowContext()
         If lastTarget IsNot Nothing AndAlso Not lastTarget.Visible Then lastHidden = True
         steps.Enqueue(Tuple.Create(matches, act))
         If stepTimer Is Nothing Then
@@ -107,6 +120,7 @@ Friend Module Ui
     ''' state left from an earlier test.
     ''' </summary>
     Public Function StartProgram(Optional ByVal keepSaved As Boolean = False) As Form1
+        UseWindowContext()
         For Each saved In {"beallitasok.sav", "figyeles.sav", "kit.sav", "accept.sav", "acceptsettings.sav"}
             If Not keepSaved Then IO.File.Delete(IO.Path.Combine(ProgramFolder, saved))
         Next
