@@ -59,6 +59,7 @@ Public Class FormsTests
         Dim mirror = NewFolder(), remote = NewSftpFolder("del" & IO.Path.GetFileName(dir))
         AddFolder(main, dir, Sub(f) EveryKindOfCopy(f, mirror, remote))
         File.WriteAllText(Path.Combine(dir, "lista.txt"), "v1")
+        Assert.True(Until(Function() File.Exists(Path.Combine(remote, "lista.txt"))))
         File.WriteAllText(Path.Combine(dir, "masik.txt"), "v1")
         Assert.True(Until(Function() File.Exists(Path.Combine(remote, "masik.txt"))))
         main.ListBox2.SelectedIndex = 0

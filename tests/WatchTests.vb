@@ -79,10 +79,10 @@ Public Class WatchTests
                            FilterTo("txt")
                            f.CheckBox4.Checked = True
                        End Sub)
-        IO.File.WriteAllText(Path.Combine(dir, "skip.log"), "log")
         IO.File.WriteAllText(Path.Combine(dir, "keep.txt"), "txt")
         Assert.True(Appears(mirror, "keep.txt"))
-        Assert.False(Until(Function() File.Exists(Path.Combine(mirror, "skip.log")), 3))
+        IO.File.WriteAllText(Path.Combine(dir, "skip.log"), "log")
+        Assert.False(Until(Function() File.Exists(Path.Combine(mirror, "skip.log")), 8))
         IO.File.WriteAllText(Path.Combine(dir, "sub", "b.txt"), "sub")
         Assert.True(Appears(mirror, "sub", "b.txt"))
     End Sub
