@@ -219,8 +219,13 @@ Friend Module Ui
         Until(Function() False, 2)
     End Sub
 
+    ''' <summary>A file's text; "" while it is missing, or still being written by the program (Mono refuses to share it then).</summary>
     Public Function Text(ByVal path As String) As String
-        Return If(IO.File.Exists(path), IO.File.ReadAllText(path), "")
+        Try
+            Return If(IO.File.Exists(path), IO.File.ReadAllText(path), "")
+        Catch ex As IO.IOException
+            Return ""
+        End Try
     End Function
 
     ''' <summary>The FTP server tests/run starts (anonymous, on 127.0.0.1:2121) and its folder.</summary>
