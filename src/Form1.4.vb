@@ -229,7 +229,7 @@ hiba:
         ' The header fields are separated by "×" and the header ends with "×|". The raw file bytes
         ' follow, then the EndTransfer marker.
         ClientSocket.Send(Encoding.UTF8.GetBytes("send" & com & "×" & msg & "×" & aliascompress & "×" & forras & "×|"), SocketFlags.None)
-        ClientSocket.SendFile(forras)
+        ClientSocket.Send(IO.File.ReadAllBytes(forras))
         ClientSocket.Send(System.Text.Encoding.UTF8.GetBytes("EndTransfer"), System.Net.Sockets.SocketFlags.None)
     End Sub
 
