@@ -284,7 +284,7 @@ Partial Public Class Form1
         System.Threading.Thread.Sleep(5000)
         threadsworing += 1
         If threadsworing > 0 Then
-            talca.Icon = My.Resources.process
+            Invoke(Sub() talca.Icon = My.Resources.process)
         End If
         ' The "True" string converts to Boolean True, so the args built in this form always take
         ' the folder branch; args(1) is the ListBox2 index as text.
@@ -298,7 +298,7 @@ Partial Public Class Form1
         threadsworing -= 1
         If threadsworing = 0 Then
             If My.Computer.FileSystem.DirectoryExists(hovament & "Temp") Then My.Computer.FileSystem.DeleteDirectory(hovament & "Temp", FileIO.DeleteDirectoryOption.DeleteAllContents)
-            talca.Icon = My.Resources.copy
+            Invoke(Sub() talca.Icon = My.Resources.copy)
         End If
     End Sub
     Private Sub letölttimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles letölttimer.Tick

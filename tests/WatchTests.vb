@@ -46,6 +46,15 @@ Public Class WatchTests
         Assert.True(Appears(dir, "notes_b0.txt"))
         IO.File.WriteAllText(Path.Combine(dir, "notes.txt"), "v2")
         Assert.True(Appears(dir, "notes_b1.txt"))
+
+        ' Files written all at once, round after round: their workers end together, and each gets its backup.
+        Dim names = Enumerable.Range(1, 20).Select(Function(n) "f" & n).ToArray()
+        For round = 0 To 5
+            For Each name In names
+                IO.File.WriteAllText(Path.Combine(dir, name & ".txt"), "r" & round)
+            Next
+            Assert.True(Until(Function() names.All(Function(n) File.Exists(Path.Combine(dir, n & "_b" & round & ".txt")))))
+        Next
     End Sub
 
     <Fact>
