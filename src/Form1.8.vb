@@ -185,8 +185,11 @@ errorhandle:
                     FileOpen(sfn, hovament + "accept.sav", OpenMode.Input)
                     If Not EOF(sfn) Then LastStatus = LineInput(sfn)
                     FileClose(sfn)
+                    Dim rules As String = LastStatus
                     sorszam = 0
-                    For filesod = 1 To accept.forras.Count
+                    For filesod = accept.forras.Count To 1 Step -1
+                        ' A local LastStatus: BackgroundWorker1 sets the field whenever a message arrives, also while this loop runs.
+                        Dim LastStatus As String = rules
                         If InStr(LastStatus, accept.forras(filesod) & "|" & accept.senders(filesod) & "|") > 0 Then
                             filestr = True
                             LastStatus = LastStatus.Substring(InStr(LastStatus, accept.forras(filesod) & "|" & accept.senders(filesod) & "|") + Len(accept.forras(filesod) & "|" & accept.senders(filesod)))
@@ -217,12 +220,12 @@ Dsz2:
                             While forras <> ""
                                 forrasout = forrasout + forras.Substring(0, InStr(forras, "\") + 1)
                                 forras = forras.Substring(InStr(forras, "\") + 1)
-                                If InStr(LastStatus, forrasout + "|" & accept.senders(filesod) & "|") > 0 Then
+                                If InStr("|" & LastStatus, "|" & forrasout + "|" & accept.senders(filesod) & "|") > 0 Then
                                     LastStatus = LastStatus.Substring(InStr(LastStatus, forrasout + "|" & accept.senders(filesod) & "|") + Len(forrasout + "|" & accept.senders(filesod)))
                                     Dim combined As String
                                     Dim mappedbase As String
                                     mappedbase = LastStatus.Substring(0, InStr(LastStatus, "|") - 1)
-                                    combined = mappedbase & "\" & accept.forras(filesod).ToString.Substring(Len(forrasout))
+                                    combined = mappedbase & IO.Path.DirectorySeparatorChar & accept.forras(filesod).ToString.Substring(Len(forrasout))
                                     If Not IsInsideFolder(mappedbase, combined) Then GoTo Dsz4
                                     If My.Computer.FileSystem.FileExists(combined) Then
                                         If DateTime.Compare(FileDateTime(combined), Convert.ToDateTime(accept.times(filesod))) = 1 Then If MsgBox("A letöltés célján már létezik egy olyan fájl, ami később lett módosítva, mint amit most le szeretne tölteni. Mindenképpen felül szeretné írni a fájlt?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Fájlküldés") = MsgBoxResult.No Then GoTo Dsz4

@@ -7,7 +7,8 @@ Imports Backup_Maker
 Public Class ServerTests
     Implements IDisposable
     Private Const Address As String = "127.0.0.1:8100"
-    Private ReadOnly server As Process = Process.Start(New ProcessStartInfo("mono", Environment.GetEnvironmentVariable("BM_SERVER_EXE") & " 8100") With {.UseShellExecute = False})
+    Private ReadOnly served As New System.Text.StringBuilder()
+    Private ReadOnly server As Process = StartServer()
     Private ReadOnly main As Form1 = StartProgram()
     Private computerA As Process
 
@@ -20,21 +21,26 @@ Public Class ServerTests
         StopProgram(main)
     End Sub
 
-    ''' <summary>A copy of the program watching one file, with upload on to GEPB, as Form2.ment saves it.</summary>
-    Private Function StartComputerA(ByVal watched As String) As Process
-        Dim folder = NewFolder()
-        For Each f In Directory.GetFiles(ProgramFolder).Where(Function(p) Not p.EndsWith(".sav"))
-            File.Copy(f, Path.Combine(folder, Path.GetFileName(f)))
-        Next
-        File.WriteAllLines(Path.Combine(folder, "beallitasok.sav"), {"False", "False", "", Address, "GEPA", "True"})
-        File.WriteAllLines(Path.Combine(folder, "figyeles.sav"),
-            {"1", watched, Path.GetFileName(watched), "False|Nincs meghatározott hely|False||True|False|szerver|False||GEPB;|Szia|", "0"})
-        Return Process.Start(New ProcessStartInfo("mono", "BackupMaker.exe") With {.WorkingDirectory = folder, .UseShellExecute = False})
+    ''' <summary>The stand-in server; what it prints (a "send" line for each file it has whole) is kept in served.</summary>
+    Private Function StartServer() As Process
+        Dim p = Process.Start(New ProcessStartInfo("mono", Environment.GetEnvironmentVariable("BM_SERVER_EXE") & " 8100") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        AddHandler p.OutputDataReceived, Sub(s, e)
+                                             SyncLock served
+                                                 served.AppendLine(e.Data)
+                                             End SyncLock
+                                         End Sub
+        p.BeginOutputReadLine()
+        Return p
     End Function
 
-    ''' <summary>The name is shorter than six characters, as accept's location test must allow.</summary>
-    <Fact>
-    Public Sub AChangeReachesBAsPending_AndFogadasFetchesIt()
+    Private Function Printed(ByVal line As String) As Boolean
+        SyncLock served
+            Return served.ToString().Contains(line)
+        End SyncLock
+    End Function
+
+    ''' <summary>Sets the server address and the computer name: B logs in.</summary>
+    Private Sub LogInAsB()
         Answer(Of Form2)(Sub(f)
                              f.TextBox2.Text = Address
                              f.OK_Button.PerformClick()
@@ -42,6 +48,24 @@ Public Class ServerTests
         main.LinkLabel5.PerformClick()
         BeComputer(main, "gepb")
         Assert.True(main.server)
+    End Sub
+
+    ''' <summary>A copy of the program watching these files, with upload on to GEPB, as Form2.ment saves it.</summary>
+    Private Function StartComputerA(ByVal ParamArray watched As String()) As Process
+        Dim folder = NewFolder()
+        For Each f In Directory.GetFiles(ProgramFolder).Where(Function(p) Not p.EndsWith(".sav"))
+            File.Copy(f, Path.Combine(folder, Path.GetFileName(f)))
+        Next
+        File.WriteAllLines(Path.Combine(folder, "beallitasok.sav"), {"False", "False", "", Address, "GEPA", "True"})
+        File.WriteAllLines(Path.Combine(folder, "figyeles.sav"),
+            {watched.Length.ToString()}.Concat(watched.SelectMany(Function(w) {w, Path.GetFileName(w), "False|Nincs meghatározott hely|False||True|False|szerver|False||GEPB;|Szia|"})).Concat({"0"}))
+        Return Process.Start(New ProcessStartInfo("mono", "BackupMaker.exe") With {.WorkingDirectory = folder, .UseShellExecute = False})
+    End Function
+
+    ''' <summary>The name is shorter than six characters, as accept's location test must allow.</summary>
+    <Fact>
+    Public Sub AChangeReachesBAsPending_AndFogadasFetchesIt()
+        LogInAsB()
 
         Dim watched = Path.Combine(NewFolder(), "a.txt")
         File.WriteAllText(watched, "v0")
@@ -70,5 +94,27 @@ Public Class ServerTests
         File.WriteAllText(watched, "v2")
         Assert.True(Until(Function() Text(target) = "v2"))
         Assert.False(accept.Visible)
+    End Sub
+
+    ''' <summary>Two of A's files wait when B logs in, one with an exact rule and one with a rule for its folder.</summary>
+    <Fact>
+    Public Sub PendingFilesAreFetchedByTheirRulesAtLogin()
+        Dim source = NewFolder(), exactTarget = Path.Combine(NewFolder(), "jelentes.txt"), folderTarget = NewFolder()
+        Dim exact = Path.Combine(source, "jelentes.txt"), inFolder = Path.Combine(source, "a.txt")
+        File.WriteAllText(exact, "v0")
+        File.WriteAllText(inFolder, "v0")
+        File.WriteAllText(Path.Combine(ProgramFolder, "accept.sav"), exact & "|GEPA|" & exactTarget & "|" & source & Path.DirectorySeparatorChar & "|GEPA|" & folderTarget & "|")
+        computerA = StartComputerA(exact, inFolder)
+        ' One at a time, until the server has each whole; a change before A watches its file goes unseen.
+        For Each watched In {exact, inFolder}
+            For attempt = 1 To 4
+                File.WriteAllText(watched, "v1")
+                If Until(Function() Printed("send " & watched & " from GEPA"), 12) Then Exit For
+            Next
+        Next
+
+        LogInAsB()
+        Assert.True(Until(Function() Text(exactTarget) = "v1" AndAlso Text(Path.Combine(folderTarget, "a.txt")) = "v1"))
+        Assert.False(Forms.accept.Visible)
     End Sub
 End Class
