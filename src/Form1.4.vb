@@ -228,9 +228,11 @@ hiba:
         End If
         ' The header fields are separated by "×" and the header ends with "×|". The raw file bytes
         ' follow, then the EndTransfer marker.
+        SyncLock ClientSocket
         ClientSocket.Send(Encoding.UTF8.GetBytes("send" & com & "×" & msg & "×" & aliascompress & "×" & forras & "×|"), SocketFlags.None)
         ClientSocket.Send(IO.File.ReadAllBytes(forras))
         ClientSocket.Send(System.Text.Encoding.UTF8.GetBytes("EndTransfer"), System.Net.Sockets.SocketFlags.None)
+        End SyncLock
     End Sub
 
     Public Sub send(ByVal forras As String, ByVal cel As String, ByVal com As String, ByVal msg As String, ByVal aliascompress As String)

@@ -117,4 +117,30 @@ Public Class ServerTests
         Assert.True(Until(Function() Text(exactTarget) = "v1" AndAlso Text(Path.Combine(folderTarget, "a.txt")) = "v1"))
         Assert.False(Forms.accept.Visible)
     End Sub
+
+    ''' <summary>A's two watched files change at the same moment while B is logged in with exact rules for both.</summary>
+    <Fact>
+    Public Sub FilesChangedTogetherEachArriveWhole()
+        Dim source = NewFolder(), targetFolder = NewFolder()
+        Dim names = {"jelentes.txt", "a.txt"}
+        Dim watched = names.Select(Function(n) Path.Combine(source, n)).ToArray()
+        Dim targets = names.Select(Function(n) Path.Combine(targetFolder, n)).ToArray()
+        File.WriteAllText(Path.Combine(ProgramFolder, "accept.sav"), String.Concat(watched.Zip(targets, Function(w, t) w & "|GEPA|" & t & "|")))
+        computerA = StartComputerA(watched)
+        ' A change before A watches its files goes unseen; one file until the server has it, then B logs in and fetches it.
+        For attempt = 1 To 4
+            File.WriteAllText(watched(0), "v0")
+            If Until(Function() Printed("send " & watched(0) & " from GEPA"), 12) Then Exit For
+        Next
+        LogInAsB()
+        Assert.True(Until(Function() Text(targets(0)) = "v0"))
+
+        For round = 1 To 3
+            For Each w In watched
+                File.WriteAllText(w, Path.GetFileName(w) & " v" & round)
+            Next
+            Assert.True(Until(Function() Text(targets(0)) = names(0) & " v" & round AndAlso Text(targets(1)) = names(1) & " v" & round))
+        Next
+        Assert.False(Forms.accept.Visible)
+    End Sub
 End Class

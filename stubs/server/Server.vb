@@ -1,7 +1,8 @@
 ' Stand-in for the program maker's exchange server (server mode), which can't be had: a small
 ' TCP server written from what the client sends and reads (Form1.kapcsolodas, sendserver,
 ' BackgroundWorker1_DoWork, Timer4_Tick and accept.letolt2). It keeps every file sent to a
-' computer until that computer fetches it.
+' computer until that computer fetches it, and tells a connected computer of its new files once,
+' a second after the first of them came, in one list.
 '   client -> server: login<NAME>|
 '                     send<NAME1;NAME2;>×<message>×<True|False>×<source path>×| + bytes + EndTransfer
 '                     receive<n>|   (n: 1-based position in the last Files list)
@@ -22,6 +23,7 @@ Module Server
 
     Private ReadOnly pending As New Dictionary(Of String, List(Of Waiting))
     Private ReadOnly clients As New Dictionary(Of String, Socket)
+    Private ReadOnly telling As New HashSet(Of String)
     Private ReadOnly gate As New Object
     Private ReadOnly EndMark As Byte() = Encoding.UTF8.GetBytes("EndTransfer")
     Private ReadOnly HeaderEnd As Byte() = Encoding.UTF8.GetBytes("×|")
@@ -80,22 +82,23 @@ Module Server
         End If
         If text.StartsWith("send") Then
             Dim headerLength As Integer = IndexOf(buffer, HeaderEnd)
-            If headerLength < 0 OrElse Not EndsWith(buffer, EndMark) Then Return False
+            Dim dataEnd As Integer = If(headerLength < 0, -1, IndexOf(buffer, EndMark, headerLength))
+            If dataEnd < 0 Then Return False
             Dim fields As String() = Encoding.UTF8.GetString(buffer.ToArray(), 4, headerLength - 4).Split("×"c)
             Dim item As New Waiting With {
                 .Message = fields(1), .Compressed = fields(2), .Source = fields(3), .Sender = name,
                 .Time = Date.Now.ToString("yyyy-MM-dd HH:mm:ss"),
-                .Data = buffer.Skip(headerLength + HeaderEnd.Length).Take(buffer.Count - headerLength - HeaderEnd.Length - EndMark.Length).ToArray()}
-            buffer.Clear()
+                .Data = buffer.Skip(headerLength + HeaderEnd.Length).Take(dataEnd - headerLength - HeaderEnd.Length).ToArray()}
+            buffer.RemoveRange(0, dataEnd + EndMark.Length)
             Console.WriteLine("send " & item.Source & " from " & name & " to " & fields(0))
             For Each recipient As String In fields(0).Split(";"c).Where(Function(r) r <> "")
                 SyncLock gate
                     If Not pending.ContainsKey(recipient.ToUpper()) Then pending(recipient.ToUpper()) = New List(Of Waiting)
                     pending(recipient.ToUpper()).Add(item)
                 End SyncLock
-                SendList(recipient.ToUpper())
+                Tell(recipient.ToUpper())
             Next
-            Return False
+            Return True
         End If
         If text.StartsWith("GetProgram") Then
             buffer.RemoveRange(0, "GetProgram".Length)
@@ -117,6 +120,21 @@ Module Server
         End SyncLock
     End Sub
 
+    ''' <summary>Sends the list a second from now, unless it is due already: files that come together are told in one list.</summary>
+    Private Sub Tell(ByVal name As String)
+        SyncLock gate
+            If Not telling.Add(name) Then Exit Sub
+        End SyncLock
+        Dim later As New Thread(Sub()
+                                    Thread.Sleep(1000)
+                                    SyncLock gate
+                                        telling.Remove(name)
+                                        SendList(name)
+                                    End SyncLock
+                                End Sub) With {.IsBackground = True}
+        later.Start()
+    End Sub
+
     ''' <summary>Sends the n-th waiting file and forgets it.</summary>
     Private Sub Deliver(ByVal client As Socket, ByVal name As String, ByVal n As Integer)
         Dim item As Waiting
@@ -131,14 +149,10 @@ Module Server
         client.Send(item.Data.Concat(EndMark).ToArray())
     End Sub
 
-    Private Function IndexOf(ByVal buffer As List(Of Byte), ByVal mark As Byte()) As Integer
-        For i As Integer = 0 To buffer.Count - mark.Length
+    Private Function IndexOf(ByVal buffer As List(Of Byte), ByVal mark As Byte(), Optional ByVal start As Integer = 0) As Integer
+        For i As Integer = start To buffer.Count - mark.Length
             If Enumerable.Range(0, mark.Length).All(Function(k) buffer(i + k) = mark(k)) Then Return i
         Next
         Return -1
-    End Function
-
-    Private Function EndsWith(ByVal buffer As List(Of Byte), ByVal mark As Byte()) As Boolean
-        Return buffer.Count >= mark.Length AndAlso IndexOf(buffer.GetRange(buffer.Count - mark.Length, mark.Length), mark) = 0
     End Function
 End Module
