@@ -62,6 +62,14 @@ Public Class ServerTests
         Return Process.Start(New ProcessStartInfo("mono", "BackupMaker.exe") With {.WorkingDirectory = folder, .UseShellExecute = False})
     End Function
 
+    ''' <summary>Writes one of A's watched files until the server has it whole: a change before A watches its file goes unseen.</summary>
+    Private Sub ChangeUntilServed(ByVal watched As String, ByVal text As String)
+        For attempt = 1 To 4
+            File.WriteAllText(watched, text)
+            If Until(Function() Printed("send " & watched & " from GEPA"), 12) Then Exit For
+        Next
+    End Sub
+
     ''' <summary>The name is shorter than six characters, as accept's location test must allow.</summary>
     <Fact>
     Public Sub AChangeReachesBAsPending_AndFogadasFetchesIt()
@@ -105,12 +113,9 @@ Public Class ServerTests
         File.WriteAllText(inFolder, "v0")
         File.WriteAllText(Path.Combine(ProgramFolder, "accept.sav"), exact & "|GEPA|" & exactTarget & "|" & source & Path.DirectorySeparatorChar & "|GEPA|" & folderTarget & "|")
         computerA = StartComputerA(exact, inFolder)
-        ' One at a time, until the server has each whole; a change before A watches its file goes unseen.
+        ' One at a time, until the server has each whole.
         For Each watched In {exact, inFolder}
-            For attempt = 1 To 4
-                File.WriteAllText(watched, "v1")
-                If Until(Function() Printed("send " & watched & " from GEPA"), 12) Then Exit For
-            Next
+            ChangeUntilServed(watched, "v1")
         Next
 
         LogInAsB()
@@ -127,11 +132,8 @@ Public Class ServerTests
         Dim targets = names.Select(Function(n) Path.Combine(targetFolder, n)).ToArray()
         File.WriteAllText(Path.Combine(ProgramFolder, "accept.sav"), String.Concat(watched.Zip(targets, Function(w, t) w & "|GEPA|" & t & "|")))
         computerA = StartComputerA(watched)
-        ' A change before A watches its files goes unseen; one file until the server has it, then B logs in and fetches it.
-        For attempt = 1 To 4
-            File.WriteAllText(watched(0), "v0")
-            If Until(Function() Printed("send " & watched(0) & " from GEPA"), 12) Then Exit For
-        Next
+        ' One file until the server has it, so A watches both; then B logs in and fetches it.
+        ChangeUntilServed(watched(0), "v0")
         LogInAsB()
         Assert.True(Until(Function() Text(targets(0)) = "v0"))
 
