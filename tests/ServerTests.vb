@@ -62,11 +62,13 @@ Public Class ServerTests
         Return Process.Start(New ProcessStartInfo("mono", "BackupMaker.exe") With {.WorkingDirectory = folder, .UseShellExecute = False})
     End Function
 
-    ''' <summary>Writes one of A's watched files until the server has it whole: a change before A watches its file goes unseen.</summary>
-    Private Sub ChangeUntilServed(ByVal watched As String, ByVal text As String)
+    ''' <summary>Writes A's watched files at once until the server has each whole: a change before A watches its file goes unseen.</summary>
+    Private Sub ChangeUntilServed(ByVal text As String, ByVal ParamArray watched As String())
         For attempt = 1 To 4
-            File.WriteAllText(watched, text)
-            If Until(Function() Printed("send " & watched & " from GEPA"), 12) Then Exit For
+            For Each w In watched
+                File.WriteAllText(w, text)
+            Next
+            If Until(Function() watched.All(Function(w) Printed("send " & w & " from GEPA")), 12) Then Exit For
         Next
     End Sub
 
@@ -115,7 +117,7 @@ Public Class ServerTests
         computerA = StartComputerA(exact, inFolder)
         ' One at a time, until the server has each whole.
         For Each watched In {exact, inFolder}
-            ChangeUntilServed(watched, "v1")
+            ChangeUntilServed("v1", watched)
         Next
 
         LogInAsB()
@@ -133,7 +135,7 @@ Public Class ServerTests
         File.WriteAllText(Path.Combine(ProgramFolder, "accept.sav"), String.Concat(watched.Zip(targets, Function(w, t) w & "|GEPA|" & t & "|")))
         computerA = StartComputerA(watched)
         ' One file until the server has it, so A watches both; then B logs in and fetches it.
-        ChangeUntilServed(watched(0), "v0")
+        ChangeUntilServed("v0", watched(0))
         LogInAsB()
         Assert.True(Until(Function() Text(targets(0)) = "v0"))
 
@@ -143,6 +145,24 @@ Public Class ServerTests
             Next
             Assert.True(Until(Function() Text(targets(0)) = names(0) & " v" & round AndAlso Text(targets(1)) = names(1) & " v" & round))
         Next
+        Assert.False(Forms.accept.Visible)
+    End Sub
+
+    ''' <summary>B logs in about half a second after both of A's files reach the server: the list told of them falls due while B fetches.</summary>
+    <Fact>
+    Public Sub FilesReachingTheServerJustBeforeLoginArriveWhole()
+        Dim source = NewFolder(), targetFolder = NewFolder()
+        Dim watched = {"jelentes.txt", "a.txt"}.Select(Function(n) Path.Combine(source, n)).ToArray()
+        Dim targets = watched.Select(Function(w) Path.Combine(targetFolder, Path.GetFileName(w))).ToArray()
+        File.WriteAllText(Path.Combine(ProgramFolder, "accept.sav"), String.Concat(watched.Zip(targets, Function(w, t) w & "|GEPA|" & t & "|")))
+        computerA = StartComputerA(watched)
+        ChangeUntilServed("v1", watched)
+        Threading.Thread.Sleep(200) ' with the login's own time, about half a second
+        LogInAsB()
+        Assert.True(Until(Function() targets.All(Function(t) Text(t) = "v1")))
+
+        File.WriteAllText(watched(1), "v2")
+        Assert.True(Until(Function() Text(targets(1)) = "v2"))
         Assert.False(Forms.accept.Visible)
     End Sub
 End Class

@@ -2,7 +2,8 @@
 ' TCP server written from what the client sends and reads (Form1.kapcsolodas, sendserver,
 ' BackgroundWorker1_DoWork, Timer4_Tick and accept.letolt2). It keeps every file sent to a
 ' computer until that computer fetches it, and tells a connected computer of its new files once,
-' a second after the first of them came, in one list.
+' a second after the first of them came, in one list, but never within a second of the last list
+' or file it sent that computer, nor in the middle of a file.
 '   client -> server: login<NAME>|
 '                     send<NAME1;NAME2;>×<message>×<True|False>×<source path>×| + bytes + EndTransfer
 '                     receive<n>|   (n: 1-based position in the last Files list)
@@ -24,6 +25,7 @@ Module Server
     Private ReadOnly pending As New Dictionary(Of String, List(Of Waiting))
     Private ReadOnly clients As New Dictionary(Of String, Socket)
     Private ReadOnly telling As New HashSet(Of String)
+    Private ReadOnly lastSent As New Dictionary(Of String, Date)
     Private ReadOnly gate As New Object
     Private ReadOnly EndMark As Byte() = Encoding.UTF8.GetBytes("EndTransfer")
     Private ReadOnly HeaderEnd As Byte() = Encoding.UTF8.GetBytes("×|")
@@ -117,10 +119,12 @@ Module Server
                 list.Append(w.Message & "|" & w.Time & "|" & w.Sender & "|" & w.Compressed & "|" & w.Source & "|")
             Next
             clients(name).Send(Encoding.UTF8.GetBytes(list.ToString()))
+            lastSent(name) = Date.Now
         End SyncLock
     End Sub
 
-    ''' <summary>Sends the list a second from now, unless it is due already: files that come together are told in one list.</summary>
+    ''' <summary>Sends the list a second from now, unless it is due already: files that come together are told in one list.
+    ''' It waits on while the computer had anything from the server in the last second, so it falls in no fetch.</summary>
     Private Sub Tell(ByVal name As String)
         SyncLock gate
             If Not telling.Add(name) Then Exit Sub
@@ -128,6 +132,9 @@ Module Server
         Dim later As New Thread(Sub()
                                     Thread.Sleep(1000)
                                     SyncLock gate
+                                        While lastSent.ContainsKey(name) AndAlso Date.Now < lastSent(name).AddSeconds(1)
+                                            Monitor.Wait(gate, 50)
+                                        End While
                                         telling.Remove(name)
                                         SendList(name)
                                     End SyncLock
@@ -142,11 +149,12 @@ Module Server
             If Not pending.ContainsKey(name) OrElse n < 1 OrElse n > pending(name).Count Then Exit Sub
             item = pending(name)(n - 1)
             pending(name).RemoveAt(n - 1)
+            client.Send(Encoding.UTF8.GetBytes("send" & item.Source & "|"))
+            ' The client reads the header on its own before it reads the bytes.
+            Thread.Sleep(300)
+            client.Send(item.Data.Concat(EndMark).ToArray())
+            lastSent(name) = Date.Now
         End SyncLock
-        client.Send(Encoding.UTF8.GetBytes("send" & item.Source & "|"))
-        ' The client reads the header on its own before it reads the bytes.
-        Thread.Sleep(300)
-        client.Send(item.Data.Concat(EndMark).ToArray())
     End Sub
 
     Private Function IndexOf(ByVal buffer As List(Of Byte), ByVal mark As Byte(), Optional ByVal start As Integer = 0) As Integer
