@@ -62,6 +62,15 @@ Public Class ServerTests
         Return Process.Start(New ProcessStartInfo("mono", "BackupMaker.exe") With {.WorkingDirectory = folder, .UseShellExecute = False})
     End Function
 
+    ''' <summary>A copy of the program watching jelentes.txt and a.txt in one folder; B has an exact rule for each, into another folder.</summary>
+    Private Sub StartComputerAWithExactRules(ByRef watched As String(), ByRef targets As String())
+        Dim source = NewFolder(), targetFolder = NewFolder()
+        watched = {"jelentes.txt", "a.txt"}.Select(Function(n) Path.Combine(source, n)).ToArray()
+        targets = watched.Select(Function(w) Path.Combine(targetFolder, Path.GetFileName(w))).ToArray()
+        File.WriteAllText(Path.Combine(ProgramFolder, "accept.sav"), String.Concat(watched.Zip(targets, Function(w, t) w & "|GEPA|" & t & "|")))
+        computerA = StartComputerA(watched)
+    End Sub
+
     ''' <summary>Writes A's watched files at once until the server has each whole: a change before A watches its file goes unseen.</summary>
     Private Sub ChangeUntilServed(ByVal text As String, ByVal ParamArray watched As String())
         For attempt = 1 To 4
@@ -128,12 +137,9 @@ Public Class ServerTests
     ''' <summary>A's two watched files change at the same moment while B is logged in with exact rules for both.</summary>
     <Fact>
     Public Sub FilesChangedTogetherEachArriveWhole()
-        Dim source = NewFolder(), targetFolder = NewFolder()
-        Dim names = {"jelentes.txt", "a.txt"}
-        Dim watched = names.Select(Function(n) Path.Combine(source, n)).ToArray()
-        Dim targets = names.Select(Function(n) Path.Combine(targetFolder, n)).ToArray()
-        File.WriteAllText(Path.Combine(ProgramFolder, "accept.sav"), String.Concat(watched.Zip(targets, Function(w, t) w & "|GEPA|" & t & "|")))
-        computerA = StartComputerA(watched)
+        Dim watched As String() = Nothing, targets As String() = Nothing
+        StartComputerAWithExactRules(watched, targets)
+        Dim names = watched.Select(Function(w) Path.GetFileName(w)).ToArray()
         ' One file until the server has it, so A watches both; then B logs in and fetches it.
         ChangeUntilServed("v0", watched(0))
         LogInAsB()
@@ -151,11 +157,8 @@ Public Class ServerTests
     ''' <summary>B logs in about half a second after both of A's files reach the server: the list told of them falls due while B fetches.</summary>
     <Fact>
     Public Sub FilesReachingTheServerJustBeforeLoginArriveWhole()
-        Dim source = NewFolder(), targetFolder = NewFolder()
-        Dim watched = {"jelentes.txt", "a.txt"}.Select(Function(n) Path.Combine(source, n)).ToArray()
-        Dim targets = watched.Select(Function(w) Path.Combine(targetFolder, Path.GetFileName(w))).ToArray()
-        File.WriteAllText(Path.Combine(ProgramFolder, "accept.sav"), String.Concat(watched.Zip(targets, Function(w, t) w & "|GEPA|" & t & "|")))
-        computerA = StartComputerA(watched)
+        Dim watched As String() = Nothing, targets As String() = Nothing
+        StartComputerAWithExactRules(watched, targets)
         ChangeUntilServed("v1", watched)
         Threading.Thread.Sleep(200) ' with the login's own time, about half a second
         LogInAsB()
