@@ -98,6 +98,8 @@ Partial Public Class Form1
                         fut = True
                         asd = asd.Substring(InStr(asd, forras(asi) & "|" & senders(asi) & "|") + Len(forras(asi) & "|" & senders(asi)))
                         alistbox1.SelectedIndex = asi - 1
+                        ' An empty target means the sender's own path, as accept shows it.
+                        label7.Text = forras(asi)
                         If asd.Substring(0, InStr(asd, "|") - 1) <> "" Then
                             ' AndAlso asks only when the target exists and is newer than the sent
                             ' time. Only an explicit No skips the download.
@@ -173,14 +175,14 @@ Partial Public Class Form1
                         End While
                     End If
                 Next
-                autocount = startedcount
+                autocount += startedcount
                 ' The list is rewritten only if some rule matched. The next pass finds no match
                 ' unless the shared list changed in between, which ends the recursion.
                 If fut Then
                     asd = ""
                     If files.Count > 0 Then
                         For i As Integer = 0 To files.Count - 1
-                            asd &= alistbox1.Items(i) & "|"
+                            asd &= msg(i + 1) & "|"
                             asd &= files(i + 1) & "|"
                             asd &= times(i + 1) & "|"
                             asd &= senders(i + 1) & "|"

@@ -86,6 +86,7 @@ Partial Public Class Form1
                         done = True
                         snd = snd.Substring(InStr(snd, forras(vmi) & "|" & senders(vmi) & "|") + Len(forras(vmi) & "|" & senders(vmi)))
                         alistbox1.SelectedIndex = vmi - 1
+                        label7.Text = forras(vmi)
                         If snd.Substring(0, InStr(snd, "|") - 1) = "" Then
                             ' The prompt appears only when the destination exists and is newer
                             ' than the send time. Answering No skips the download.
@@ -164,15 +165,15 @@ Partial Public Class Form1
                         End While
                     End If
                 Next
-                ' Number of downloads started in this pass.
-                autocount = count
+                ' Downloads started in this pass add to those of the pass that called this one.
+                autocount += count
                 ' The remaining records are written back to the remote list, and the check then
                 ' runs again on the new list. This repeats until a pass accepts nothing.
                 If done = True Then
                     snd = ""
                     If files.Count > 0 Then
                         For i As Integer = 0 To files.Count - 1
-                            snd = snd & alistbox1.Items(i) & "|"
+                            snd = snd & msg(i + 1) & "|"
                             snd = snd & files(i + 1) & "|"
                             snd = snd & times(i + 1) & "|"
                             snd = snd & senders(i + 1) & "|"

@@ -203,14 +203,14 @@ hiba:
     Private Function GetPartAfterBackupMarker(ByVal filename As String) As String
         Dim q As String
         Do Until filename = ""
-            If filename.Substring(Len(filename) - 1) = "_b" Then Return q Else q = filename.Substring(Len(filename) - 1) & q : filename = filename.Substring(0, Len(filename) - 1)
+            If filename.EndsWith("_b") Then Return q Else q = filename.Substring(Len(filename) - 1) & q : filename = filename.Substring(0, Len(filename) - 1)
         Loop
     End Function
 
     Private Function befal_(ByVal filename As String) As String
         Dim q As String
         Do Until filename = ""
-            If filename.Substring(Len(filename) - 1) = "_b" Then Return filename.Substring(0, Len(filename) - 1) Else q = filename.Substring(Len(filename) - 1) & q : filename = filename.Substring(0, Len(filename) - 1)
+            If filename.EndsWith("_b") Then Return filename.Substring(0, Len(filename) - 2) Else q = filename.Substring(Len(filename) - 1) & q : filename = filename.Substring(0, Len(filename) - 1)
         Loop
     End Function
 
@@ -223,10 +223,12 @@ hiba:
             pathdir = pathdir & what2.Substring(0, InStr(what2, IO.Path.DirectorySeparatorChar))
             what2 = what2.Substring(InStr(what2, IO.Path.DirectorySeparatorChar))
         End While
-        If InStr(what2.Substring(InStr(what2, "_b") + 1), ".") = 0 Then Return False
-        ' Requires digits between "_b" and the first dot of the file name. For "a_b3.txt", InStr
-        ' gives 2, Substring(3) is "3.txt", and the part before the dot, "3", is numeric.
-        If IsNumeric(what2.Substring(InStr(what2, "_b") + 1).Substring(0, InStr(what2.Substring(InStr(what2, "_b") + 1), ".") - 1)) Then Return True
+        ' The marker must stand in the file name itself, not only in a folder of the path.
+        If InStr(what2, "_b") = 0 Then Return False
+        If InStr(what2.Substring(InStrRev(what2, "_b") + 1), ".") = 0 Then Return False
+        ' Requires digits between the last "_b" and the next dot. For "a_b3.txt", InStrRev gives
+        ' 2, Substring(3) is "3.txt", and the part before the dot, "3", is numeric.
+        If IsNumeric(what2.Substring(InStrRev(what2, "_b") + 1).Substring(0, InStr(what2.Substring(InStrRev(what2, "_b") + 1), ".") - 1)) Then Return True
         Return False
     End Function
 
@@ -254,7 +256,8 @@ hiba:
                         End While
                         Dim myfiles As Collections.ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(dir)
                         For j = 0 To myfiles.Count - 1
-                            If IsBackupFile(myfiles.Item(j)) Then
+                            ' Only the selected file's own backups: "lista_b0.txt" without its "_b0" is "lista.txt".
+                            If IsBackupFile(myfiles.Item(j)) AndAlso befal_(IO.Path.GetFileName(myfiles(j))) & Mid(GetPartAfterBackupMarker(myfiles(j)), InStr(GetPartAfterBackupMarker(myfiles(j)), ".")) = filename1 Then
                                 ' In file mode files are deleted at once. The final loop deletes
                                 ' nothing here because it runs only when delf is False.
                                 Kill(myfiles(j))
@@ -264,7 +267,7 @@ hiba:
                     Else
                         Dim myfiles As Collections.ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(str.Substring(0, InStr(str, "|") - 1))
                         For j = 0 To myfiles.Count - 1
-                            If IsBackupFile(myfiles.Item(j)) Then
+                            If IsBackupFile(myfiles.Item(j)) AndAlso befal_(IO.Path.GetFileName(myfiles(j))) & Mid(GetPartAfterBackupMarker(myfiles(j)), InStr(GetPartAfterBackupMarker(myfiles(j)), ".")) = ListBox3.SelectedItems(i) Then
                                 Kill(myfiles(j))
                                 hogy.Add(myfiles(j))
                             End If

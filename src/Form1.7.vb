@@ -302,7 +302,7 @@ Partial Public Class Form1
                 Select Case MsgBox("A Biztonsági Másolónak megjelent az új, " & latestver2 & "-s verziója." & vbCrLf & "Kívánja frissíteni a programot?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.SystemModal, "Frissítés")
                     Case MsgBoxResult.Yes
                         If My.Computer.Network.IsAvailable = True Then
-                            My.Computer.Network.DownloadFile("http://bmupdates.example/backup_maker/Backup Maker updater.exe", hovament & "updater.exe", "", "", False, 60000, True)
+                            My.Computer.Network.DownloadFile("https://bmupdates.example/backup_maker/Backup Maker updater.exe", hovament & "updater.exe", "", "", False, 60000, True)
                             Shell(hovament & "updater.exe", AppWinStyle.NormalFocus)
                             End
                         Else

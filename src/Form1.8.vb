@@ -86,17 +86,24 @@ errorhandle:
                 Dim egybuf(32767) As Byte
                 ClientSocket.ReceiveTimeout = 2000000000
                 darabrec = ClientSocket.Receive(egybuf, 512, System.Net.Sockets.SocketFlags.None)
-                LastStatus = System.Text.Encoding.UTF8.GetString(egybuf, 0, darabrec)
-                If LastStatus.StartsWith("send") Then
+                ' 0 bytes: the server closed the connection.
+                If darabrec = 0 Then Exit Sub
+                ' A file's header is handled here; the other messages are left for Timer4_Tick.
+                Dim uzenet As String = System.Text.Encoding.UTF8.GetString(egybuf, 0, darabrec)
+                If Not uzenet.StartsWith("send") Then LastStatus = uzenet
+                If uzenet.StartsWith("send") Then
                     Dim destination As String
                     Dim compresse As Integer
+                    Dim dtoc As Boolean
+                    ' accept.letolt2 adds records at the end at the same time.
+                    SyncLock ClientSocket
                     compresse = pendingdownloads.Substring(0, InStr(pendingdownloads, "|") - 1)
                     pendingdownloads = pendingdownloads.Substring(InStr(pendingdownloads, "|"))
                     destination = pendingdownloads.Substring(0, InStr(pendingdownloads, "|") - 1)
                     pendingdownloads = pendingdownloads.Substring(InStr(pendingdownloads, "|"))
-                    Dim dtoc As Boolean
                     dtoc = pendingdownloads.Substring(0, InStr(pendingdownloads, "|") - 1)
                     pendingdownloads = pendingdownloads.Substring(InStr(pendingdownloads, "|"))
+                    End SyncLock
                     forrasout = ""
                     Dim forras As String
                     forras = destination
@@ -111,13 +118,14 @@ errorhandle:
                         sendername = sendername + sok.Substring(0, InStr(sok, "."))
                         sok = sok.Substring(InStr(sok, "."))
                     End While
-                    sendername = sendername.Substring(0, Len(sendername) - 1)
+                    If sendername <> "" Then sendername = sendername.Substring(0, Len(sendername) - 1)
 
                     If Not My.Computer.FileSystem.DirectoryExists(hovament + "Temp") Then My.Computer.FileSystem.CreateDirectory(hovament + "Temp")
                     Dim fs As IO.FileStream
                     fs = New IO.FileStream(hovament + "Temp\" + forras, IO.FileMode.Create)
                     While True
                         darabrec = ClientSocket.Receive(egybuf, 32768, 0)
+                        If darabrec = 0 Then fs.Close() : Exit Sub
                         If darabrec >= 11 Then
                             If System.Text.Encoding.UTF8.GetString(egybuf, darabrec - 11, 11) = "EndTransfer" Then
                                 If darabrec > 11 Then fs.Write(egybuf, 0, darabrec - 11)
@@ -145,6 +153,8 @@ errorhandle:
     End Sub
 
     Private Sub Timer4_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer4.Tick
+        ' BackgroundWorker1 sets the field whenever a message arrives: the tick takes it and empties it at once.
+        Dim LastStatus As String = Threading.Interlocked.Exchange(Me.LastStatus, "")
         If LastStatus = "" Then Exit Sub
         Dim forrasout As String, filestr As Boolean
         If LastStatus.StartsWith("NewVersion") Then If MsgBox("A Biztonsági Másolónak megjelent az új, " & LastStatus.Substring(0, InStr(LastStatus, "|") - 1) & "-s verziója." & vbNewLine & "Kívánja frissíteni a programot?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.SystemModal, "Frissítés") = MsgBoxResult.Yes Then ClientSocket.Send(System.Text.Encoding.UTF8.GetBytes("GetProgram"))
@@ -188,8 +198,7 @@ errorhandle:
                     Dim rules As String = LastStatus
                     sorszam = 0
                     For filesod = accept.forras.Count To 1 Step -1
-                        ' A local LastStatus: BackgroundWorker1 sets the field whenever a message arrives, also while this loop runs.
-                        Dim LastStatus As String = rules
+                        LastStatus = rules
                         If InStr(LastStatus, accept.forras(filesod) & "|" & accept.senders(filesod) & "|") > 0 Then
                             filestr = True
                             LastStatus = LastStatus.Substring(InStr(LastStatus, accept.forras(filesod) & "|" & accept.senders(filesod) & "|") + Len(accept.forras(filesod) & "|" & accept.senders(filesod)))
@@ -217,9 +226,9 @@ Dsz2:
                             forrasout = ""
                             Dim forras As String
                             forras = accept.forras(filesod)
-                            While forras <> ""
-                                forrasout = forrasout + forras.Substring(0, InStr(forras, "\") + 1)
-                                forras = forras.Substring(InStr(forras, "\") + 1)
+                            While InStr(forras, IO.Path.DirectorySeparatorChar) <> 0
+                                forrasout = forrasout + forras.Substring(0, InStr(forras, IO.Path.DirectorySeparatorChar))
+                                forras = forras.Substring(InStr(forras, IO.Path.DirectorySeparatorChar))
                                 If InStr("|" & LastStatus, "|" & forrasout + "|" & accept.senders(filesod) & "|") > 0 Then
                                     LastStatus = LastStatus.Substring(InStr(LastStatus, forrasout + "|" & accept.senders(filesod) & "|") + Len(forrasout + "|" & accept.senders(filesod)))
                                     Dim combined As String

@@ -19,8 +19,8 @@ Partial Public Class Form1
                 End If
             Next
             Dim args(2) As String
-            args(0) = "True"
-            args(1) = ListBox2.Items.IndexOf(f.Substring(InStrRev(f, "\")))
+            args(0) = "False"
+            args(1) = ListBox1.Items.IndexOf(f)
             args(2) = f
             Dim changed As New System.ComponentModel.BackgroundWorker
             AddHandler changed.DoWork, AddressOf changedworker
@@ -282,12 +282,12 @@ Partial Public Class Form1
         ' Each change waits 5 seconds on its own worker thread before copying; every event that
         ' passes the debounce starts a new worker.
         System.Threading.Thread.Sleep(5000)
-        threadsworing += 1
+        Threading.Interlocked.Increment(threadsworing)
         If threadsworing > 0 Then
             Invoke(Sub() talca.Icon = My.Resources.process)
         End If
-        ' The "True" string converts to Boolean True, so the args built in this form always take
-        ' the folder branch; args(1) is the ListBox2 index as text.
+        ' "True" converts to Boolean True and takes the folder branch, with args(1) the ListBox2
+        ' index as text; "False" takes the file branch, with the ListBox1 index.
         If e.Argument(0) Then
             mappachanged(e.Argument(1), e.Argument(2))
         Else
@@ -295,8 +295,7 @@ Partial Public Class Form1
         End If
         ' Temp holds the 7-Zip archives waiting to be sent, so it is removed only when the last
         ' running worker finishes, never while another worker may still be using it.
-        threadsworing -= 1
-        If threadsworing = 0 Then
+        If Threading.Interlocked.Decrement(threadsworing) = 0 Then
             If My.Computer.FileSystem.DirectoryExists(hovament & "Temp") Then My.Computer.FileSystem.DeleteDirectory(hovament & "Temp", FileIO.DeleteDirectoryOption.DeleteAllContents)
             Invoke(Sub() talca.Icon = My.Resources.copy)
         End If

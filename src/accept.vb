@@ -77,7 +77,8 @@ Public Class accept
                         End If
                     End If
                 End If
-                letolt(files(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1), Label7.Text, CBool(compress(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)), ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
+                ' A file that did not arrive stays offered.
+                If Not letolt(files(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1), Label7.Text, CBool(compress(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)), ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1) Then GoTo kov3
                 Dim ext As String = Label7.Text
                 Dim larr As Byte = 0
                 While InStr(ext, ".") <> 0
@@ -96,8 +97,10 @@ kov:
                 End While
                 SaveFileDialog1.FileName = tmpfile
                 SaveFileDialog1.ShowDialog()
+                ' Cancelled: this file and the rest stay, without the rule begun for this one.
                 If SaveFileDialog1.FileName = tmpfile Then
-                    Exit Sub
+                    If CheckBox2.Checked Then ing = ing.Substring(0, Len(ing) - Len(Label7.Text + "|" + Label5.Text + "|"))
+                    Exit For
                 End If
                 ing = ing + SaveFileDialog1.FileName + "|"
                 If My.Computer.FileSystem.FileExists(SaveFileDialog1.FileName) Then
@@ -107,7 +110,7 @@ kov:
                         End If
                     End If
                 End If
-                letolt(files(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1), SaveFileDialog1.FileName, CBool(compress(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)), ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
+                If Not letolt(files(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1), SaveFileDialog1.FileName, CBool(compress(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)), ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1) Then GoTo kov3
 kov2:
             End If
             files.Remove(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
@@ -117,6 +120,7 @@ kov2:
             msg.Remove(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
             compress.Remove(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
             ListBox1.Items.Remove(ListBox1.SelectedItems(i))
+kov3:
         Next
         If CheckBox2.Checked Then
             Dim file1 As Int16 = FreeFile()
@@ -173,10 +177,13 @@ kov2:
                 Dim sshclient As New Jscape.Sftp.Sftp(connectdetails)
                 sshclient.LicenseKey = Form1.sshlicense
                 Dim szam As String
+                Err.Clear()
                 sshclient.Connect()
                 sshclient.Download(Form1.hovament + "hanyembernekkuldi.txt", tmpnev + ".hanyembernekkuldi")
                 szam = My.Computer.FileSystem.ReadAllText(Form1.hovament + "hanyembernekkuldi.txt")
-                If szam <= 1 Then
+                ' Without the count from the server nothing is counted down or deleted.
+                If Err.Number <> 0 Then
+                ElseIf szam <= 1 Then
                     sshclient.DeleteFile(tmpnev)
                     sshclient.DeleteFile(tmpnev + ".hanyembernekkuldi")
                 Else
@@ -249,10 +256,11 @@ kov2:
             FileClose(file1)
         End If
     End Sub
-    Public Sub letolt(ByVal honnan As String, ByVal hova As String, ByVal compress As Boolean, ByVal i As Integer)
+    ''' <summary>True once the file is in place (in server mode, once it is asked for).</summary>
+    Public Function letolt(ByVal honnan As String, ByVal hova As String, ByVal compress As Boolean, ByVal i As Integer) As Boolean
         If Form1.server Then
             letolt2(i, hova, compress)
-            Exit Sub
+            Return True
         End If
         On Error GoTo naha
         Dim filename As String = hova
@@ -267,7 +275,7 @@ kov2:
             conv2 = conv2 + nevresz.Substring(0, InStr(nevresz, "."))
             nevresz = nevresz.Substring(InStr(nevresz, "."))
         End While
-        conv2 = conv2.Substring(0, Len(conv2) - 1)
+        If conv2 <> "" Then conv2 = conv2.Substring(0, Len(conv2) - 1)
         If Not My.Computer.FileSystem.DirectoryExists(hova.Substring(0, InStrRev(hova, IO.Path.DirectorySeparatorChar) - 1)) Then
             My.Computer.FileSystem.CreateDirectory(hova.Substring(0, InStrRev(hova, IO.Path.DirectorySeparatorChar) - 1))
         End If
@@ -312,15 +320,18 @@ kov2:
             Form1.delifinside(hova, 50000000L)
         End If
         My.Computer.FileSystem.DeleteDirectory(Form1.hovament + "Temp", FileIO.DeleteDirectoryOption.DeleteAllContents)
-        Exit Sub
+        Return True
 naha:
         MsgBox("A letöltés megszakadt.", MsgBoxStyle.Critical, "Letöltés")
-    End Sub
+    End Function
     Public Sub letolt2(ByVal i As Integer, ByVal hova As String, ByVal compress As Boolean)
         On Error GoTo intermedier
         ' Recorded before asking: BackgroundWorker1 reads the record as soon as the file arrives.
         Dim elso As Boolean = Form1.pendingdownloads = ""
-        Form1.pendingdownloads = Form1.pendingdownloads & i & "|" & hova & "|" & compress & "|"
+        ' BackgroundWorker1 takes records off the front at the same time.
+        SyncLock Form1.ClientSocket
+            Form1.pendingdownloads = Form1.pendingdownloads & i & "|" & hova & "|" & compress & "|"
+        End SyncLock
         If elso Then
             Form1.ClientSocket.Send(Encoding.UTF8.GetBytes("receive" & i & "|"))
         End If

@@ -47,11 +47,14 @@ Public Class FormsTests
     <Fact>
     Public Sub DeleteCopiesOfAWatchedFile()
         Dim mirror = NewFolder(), remote = NewSftpFolder("del" & IO.Path.GetFileName(dir)), watched = Path.Combine(dir, "lista.txt")
+        Dim otherBackup = Path.Combine(dir, "masik_b0.txt")
+        File.WriteAllText(otherBackup, "masik")
         File.WriteAllText(watched, "v1")
         AddFile(main, watched, Sub(f) EveryKindOfCopy(f, mirror, remote))
         File.WriteAllText(watched, "v2")
         main.ListBox3.SelectedIndex = 0
         EachChoiceRemovesJustItsCopies(main.LinkLabel9, Path.Combine(dir, "lista_b0.txt"), Path.Combine(mirror, "lista.txt"), Path.Combine(remote, "lista.txt"))
+        Assert.True(File.Exists(otherBackup))
     End Sub
 
     <Fact>

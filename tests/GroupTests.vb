@@ -136,4 +136,81 @@ Public Class GroupTests
         Assert.False(File.Exists(Path.Combine(uploads, "terv.txt")))
         Assert.False(File.Exists(Path.Combine(uploads, "terv.txt.hanyembernekkuldi")))
     End Sub
+
+    ''' <summary>The tray balloon's text, "" while none shows.</summary>
+    Private Function Balloon() As String
+        Dim shown = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "BalloonWindow")
+        Return If(shown Is Nothing, "", shown.Text)
+    End Function
+
+    ''' <summary>
+    ''' A list written by hand, read over FTP (check) or SFTP (check2). Two files go by rule, one
+    ''' with an empty target to the sender's own path and one into a file with no extension; the
+    ''' records left keep their messages. Then Fogadás of two files with the second dialog
+    ''' cancelled, of a file that is not on the server, and rejecting a file that has no count.
+    ''' </summary>
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub WhatIsNotTakenStaysOnTheList(ByVal overSftp As Boolean)
+        Dim lists, stored, location As String
+        If overSftp Then
+            lists = NewSftpFolder(group)
+            stored = NewSftpFolder(group & "x")
+            location = Sftp & group & "x/"
+            SetGroup(main, "sftp://" & Sftp & group & "/")
+        Else
+            lists = Directory.CreateDirectory(Path.Combine(FtpRoot, group)).FullName
+            stored = Directory.CreateDirectory(Path.Combine(FtpRoot, group & "x")).FullName
+            location = Ftp & group & "x/"
+            SetGroup(main, Ftp & group & "/")
+        End If
+        Dim source = NewFolder(), target = NewFolder(), list = Path.Combine(lists, "GEPBcomputer.txt")
+        Dim record = Function(message As String, name As String) message & "|" & location & name & "|2026.12.15. 10:00:00|GEPA|" & Path.Combine(source, name) & "|False|"
+        For Each name In {"egy.txt", "harom", "ketto.txt", "negy.txt", "ot.txt"}
+            File.WriteAllText(Path.Combine(stored, name), name)
+            If name <> "ot.txt" Then File.WriteAllText(Path.Combine(stored, name & ".hanyembernekkuldi"), "1")
+        Next
+        File.WriteAllText(list, record("a", "egy.txt") & record("b", "harom") & record("c", "ketto.txt") & record("d", "negy.txt") & record("e", "nincs.txt") & record("f", "ot.txt"))
+        If overSftp Then Process.Start("chown", "-R bmtest " & lists & " " & stored).WaitForExit()
+        File.WriteAllText(Path.Combine(ProgramFolder, "accept.sav"), Path.Combine(source, "egy.txt") & "|GEPA||" & Path.Combine(source, "harom") & "|GEPA|" & Path.Combine(target, "kapott") & "|")
+        BeComputer(main, "gepb")
+        CheckNow(main)
+        Assert.True(Until(Function() Text(Path.Combine(source, "egy.txt")) = "egy.txt" AndAlso Text(Path.Combine(target, "kapott")) = "harom"))
+        Assert.True(Until(Function() Balloon() = "A program automatikusan letöltött 2 fájlt."))
+        Assert.Equal(record("c", "ketto.txt") & record("d", "negy.txt") & record("e", "nincs.txt") & record("f", "ot.txt"), Text(list).TrimEnd())
+
+        Dim accept = Forms.accept
+        Dim pick = Sub(names As String())
+                       For i = 0 To accept.ListBox1.Items.Count - 1
+                           If names.Contains(accept.ListBox1.Items(i)) Then accept.ListBox1.SetSelected(i, True)
+                       Next
+                       For i = 0 To accept.ListBox1.Items.Count - 1
+                           If Not names.Contains(accept.ListBox1.Items(i)) Then accept.ListBox1.SetSelected(i, False)
+                       Next
+                   End Sub
+        Assert.Equal({"ketto.txt", "negy.txt", "nincs.txt", "ot.txt"}, accept.ListBox1.Items.Cast(Of String)())
+        accept.CheckBox1.Checked = False
+        pick({"ketto.txt", "negy.txt"})
+        ChooseFile(Path.Combine(target, "negy.txt"))
+        CancelFile()
+        accept.Button1.PerformClick()
+        Assert.Equal("negy.txt", Text(Path.Combine(target, "negy.txt")))
+        Assert.Equal({"ketto.txt", "nincs.txt", "ot.txt"}, accept.ListBox1.Items.Cast(Of String)())
+        Assert.Equal(record("c", "ketto.txt") & record("e", "nincs.txt") & record("f", "ot.txt"), Text(list).TrimEnd())
+
+        pick({"nincs.txt"})
+        ChooseFile(Path.Combine(target, "nincs.txt"))
+        Press("OK")
+        accept.Button1.PerformClick()
+        Assert.True(Answered)
+        Assert.Equal({"ketto.txt", "nincs.txt", "ot.txt"}, accept.ListBox1.Items.Cast(Of String)())
+        Assert.Equal(record("c", "ketto.txt") & record("e", "nincs.txt") & record("f", "ot.txt"), Text(list).TrimEnd())
+
+        pick({"ot.txt"})
+        Press("Yes")
+        accept.Button2.PerformClick()
+        Assert.Equal({"ketto.txt", "nincs.txt"}, accept.ListBox1.Items.Cast(Of String)())
+        Assert.True(File.Exists(Path.Combine(stored, "ot.txt")))
+    End Sub
 End Class

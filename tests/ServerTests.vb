@@ -17,7 +17,7 @@ Public Class ServerTests
         If computerA IsNot Nothing AndAlso Not computerA.HasExited Then computerA.Kill()
         If main.ClientSocket IsNot Nothing Then main.ClientSocket.Close()
         Until(Function() Not main.BackgroundWorker1.IsBusy, 10)
-        server.Kill()
+        If Not server.HasExited Then server.Kill()
         StopProgram(main)
     End Sub
 
@@ -81,7 +81,7 @@ Public Class ServerTests
         Next
     End Sub
 
-    ''' <summary>The name is shorter than six characters, as accept's location test must allow.</summary>
+    ''' <summary>The name is shorter than six characters, as accept's location test must allow; the target has no extension.</summary>
     <Fact>
     Public Sub AChangeReachesBAsPending_AndFogadasFetchesIt()
         LogInAsB()
@@ -102,7 +102,7 @@ Public Class ServerTests
         Assert.Equal("GEPA", accept.senders(1))
         Assert.Equal(watched, accept.forras(1))
 
-        Dim target = Path.Combine(NewFolder(), "a.txt")
+        Dim target = Path.Combine(NewFolder(), "a")
         AcceptFirstInto(accept, target)
         Assert.True(Until(Function() Text(target) = sent))
         Assert.Contains(watched & "|GEPA|" & target & "|", Text(Path.Combine(ProgramFolder, "accept.sav")))
@@ -132,6 +132,18 @@ Public Class ServerTests
         LogInAsB()
         Assert.True(Until(Function() Text(exactTarget) = "v1" AndAlso Text(Path.Combine(folderTarget, "a.txt")) = "v1"))
         Assert.False(Forms.accept.Visible)
+    End Sub
+
+    ''' <summary>The server goes away while B fetches a file: B's receiving worker ends.</summary>
+    <Fact>
+    Public Sub TheServerClosingEndsTheReceivingWorker()
+        Dim watched As String() = Nothing, targets As String() = Nothing
+        StartComputerAWithExactRules(watched, targets)
+        ChangeUntilServed("v1", watched(0))
+        LogInAsB()
+        Assert.True(Until(Function() Printed("receive 1 for GEPB")))
+        server.Kill()
+        Assert.True(Until(Function() Not main.BackgroundWorker1.IsBusy, 10))
     End Sub
 
     ''' <summary>A's two watched files change at the same moment while B is logged in with exact rules for both.</summary>

@@ -72,6 +72,8 @@ Friend Module Ui
                 Dim st = steps.Dequeue()
                 lastTarget = f
                 lastHidden = False
+                ' A dialog shown again within one click (a loop of ShowDialog) is hidden between two ticks.
+                AddHandler f.VisibleChanged, AddressOf TargetVisibleChanged
                 ' Run from the message loop, not inside Tick: a step may open a nested modal
                 ' window, and the timer does not tick again while Tick runs.
                 f.BeginInvoke(st.Item2, f)
@@ -80,14 +82,27 @@ Friend Module Ui
         Next
     End Sub
 
+    Private Sub TargetVisibleChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If sender Is lastTarget AndAlso Not lastTarget.Visible Then lastHidden = True
+    End Sub
+
     ''' <summary>The file dialog: types the path and opens it.</summary>
     Public Sub ChooseFile(ByVal path As String)
-        Answer(Function(f) All(f).OfType(Of ComboBox)().Any(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown) AndAlso All(f).Any(Function(c) c.GetType().Name = "MWFFileView"),
+        Answer(AddressOf IsFileDialog,
                Sub(f)
                    All(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
                    CType(f.AcceptButton, Button).PerformClick()
                End Sub)
     End Sub
+
+    ''' <summary>The file dialog: cancels it.</summary>
+    Public Sub CancelFile()
+        Answer(AddressOf IsFileDialog, Sub(f) CType(f.CancelButton, Button).PerformClick())
+    End Sub
+
+    Private Function IsFileDialog(ByVal f As Form) As Boolean
+        Return All(f).OfType(Of ComboBox)().Any(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown) AndAlso All(f).Any(Function(c) c.GetType().Name = "MWFFileView")
+    End Function
 
     ''' <summary>The folder dialog: picks the folder and presses OK.</summary>
     Public Sub ChooseFolder(ByVal dialog As FolderBrowserDialog, ByVal path As String)

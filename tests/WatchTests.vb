@@ -38,8 +38,10 @@ Public Class WatchTests
         Assert.False(Until(Function() File.Exists(Path.Combine(dir, "report_b2.txt")), 8))
     End Sub
 
+    ''' <summary>The folder's own name has the backup marker, which marks no file in it.</summary>
     <Fact>
     Public Sub NumberedBackupsOfAFileInAWatchedFolder()
+        Dim dir = Directory.CreateDirectory(Path.Combine(Me.dir, "regi_b2")).FullName
         AddFolder(main, dir, Sub(f) f.CheckBox1.Checked = True)
         Assert.Equal(dir, main.ListBox2.Items(0))
         IO.File.WriteAllText(Path.Combine(dir, "notes.txt"), "v1")
