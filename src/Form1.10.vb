@@ -20,8 +20,9 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub addsend(forras As String, cel As String, com As String, msg As String, aliascompress As String, fn As String)
         pendingsendings.Add(forras & "¤" & cel & "¤" & com & "¤" & msg & "¤" & aliascompress & "¤" & fn & "¤" & "0")
-        ' A running worker keeps looping until the queue is empty, so it also picks up this entry.
-        ' The worker is only started when idle.
+        ' A running worker keeps looping until the queue is empty, so it also picks up this entry;
+        ' one added after its last look is sent by sendworker_RunWorkerCompleted. The worker is only
+        ' started when idle.
         If Not sendworker.IsBusy Then
             sendworker.RunWorkerAsync()
         End If
@@ -68,6 +69,11 @@ Partial Public Class Form1
             ' being processed.
             pendingsendings.RemoveAt(0)
         End While
+    End Sub
+    Private Sub sendworker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles sendworker.RunWorkerCompleted
+        ' addsend may start it at the same moment from another thread.
+        On Error Resume Next
+        If pendingsendings.Count > 0 And Not sendworker.IsBusy Then sendworker.RunWorkerAsync()
     End Sub
     Private Sub checkworker_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles checkworker.DoWork
         check(e.Argument)
@@ -123,17 +129,19 @@ errorend1:
     End Sub
     Private Sub FájlokÉsMappákFigyelésénekSzüneteltetéseToolStripMenuItem_Click(sender As Object, e As System.EventArgs) Handles FájlokÉsMappákFigyelésénekSzüneteltetéseToolStripMenuItem.Click
         ' The pause state is read from the item's caption, so the comparison text must match the
-        ' caption set below exactly. Each menu item tracks its own state through its own caption.
+        ' caption set below exactly. Each item sets both captions, so either one shows the real state.
         If FájlokÉsMappákFigyelésénekSzüneteltetéseToolStripMenuItem.Text = "Fájlok és mappák figyelésének szüneteltetése" Then
             masolastiltva = True
             Me.Text = "Figyelés szüneteltetve - Biztonsági másolat készítő"
             talca.Text = "Figyelés szüneteltetve - Biztonsági másolat készítő"
             FájlokÉsMappákFigyelésénekSzüneteltetéseToolStripMenuItem.Text = "Fájlok és mappák figyelésének folytatása"
+            FájlokÉsMappákFigyelésénekSzüneteltetéseToolStripMenuItem1.Text = "Fájlok és mappák figyelésének folytatása"
         Else
             masolastiltva = False
             Me.Text = "Biztonsági másolat készítő"
             talca.Text = "Biztonsági másolat készítő"
             FájlokÉsMappákFigyelésénekSzüneteltetéseToolStripMenuItem.Text = "Fájlok és mappák figyelésének szüneteltetése"
+            FájlokÉsMappákFigyelésénekSzüneteltetéseToolStripMenuItem1.Text = "Fájlok és mappák figyelésének szüneteltetése"
         End If
     End Sub
     Private Sub FájlokÉsMappákFigyelésénekSzüneteltetéseToolStripMenuItem1_Click(sender As Object, e As System.EventArgs) Handles FájlokÉsMappákFigyelésénekSzüneteltetéseToolStripMenuItem1.Click
@@ -142,11 +150,13 @@ errorend1:
             Me.Text = "Figyelés szüneteltetve - Biztonsági másolat készítő"
             talca.Text = "Figyelés szüneteltetve - Biztonsági másolat készítő"
             FájlokÉsMappákFigyelésénekSzüneteltetéseToolStripMenuItem1.Text = "Fájlok és mappák figyelésének folytatása"
+            FájlokÉsMappákFigyelésénekSzüneteltetéseToolStripMenuItem.Text = "Fájlok és mappák figyelésének folytatása"
         Else
             masolastiltva = False
             Me.Text = "Biztonsági másolat készítő"
             talca.Text = "Biztonsági másolat készítő"
             FájlokÉsMappákFigyelésénekSzüneteltetéseToolStripMenuItem1.Text = "Fájlok és mappák figyelésének szüneteltetése"
+            FájlokÉsMappákFigyelésénekSzüneteltetéseToolStripMenuItem.Text = "Fájlok és mappák figyelésének szüneteltetése"
         End If
     End Sub
 End Class

@@ -117,7 +117,7 @@ Partial Public Class Form1
                 teszt2 = teszt2 & teszt.Substring(0, InStr(teszt, IO.Path.DirectorySeparatorChar))
                 teszt = teszt.Substring(InStr(teszt, IO.Path.DirectorySeparatorChar))
             End While
-            If Not dirs.Contains(teszt2) Then dirs.Add(teszt2)
+            If Not dirs.Contains(teszt2) Then dirs.Add(teszt2, teszt2)
         Next
         For i = 1 To dirs.Count
             Shell("explorer.exe /n,/e," & (dirs.Item(i)), AppWinStyle.MaximizedFocus)
