@@ -261,7 +261,6 @@ Dsz3:
             End If
             If accept.ListBox1.Items.Count > 0 Then accept.Show()
         End If
-        LastStatus = ""
     End Sub
 
     Private Sub fileFSWatcher_Changed(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs)
