@@ -29,9 +29,9 @@ Partial Public Class Form1
         If InStr(sf, "|" & cel & fn & "|") = 0 Then
             If aliascompress = "" Then
                 ' The time is UTC plus a fixed two hours, with no daylight-saving adjustment.
-                sf = sf & msg & "|" & cel & fn & "|" & (CDate(Date.UtcNow).AddHours(2)) & "|" & username & "|" & forras & "|" & "False|"
+                sf = sf & msg & "|" & cel & fn & "|" & Date.UtcNow.AddHours(2) & "|" & username & "|" & forras & "|" & "False|"
             Else
-                sf = sf & msg & "|" & cel & fn & "|" & (CDate(Date.UtcNow).AddHours(2)) & "|" & username & "|" & aliascompress & "|" & "True|"
+                sf = sf & msg & "|" & cel & fn & "|" & Date.UtcNow.AddHours(2) & "|" & username & "|" & aliascompress & "|" & "True|"
             End If
             bf = FreeFile()
             FileOpen(bf, hovament & "send.txt", OpenMode.Output)
@@ -54,15 +54,15 @@ lab:
     Private Sub trysend2(forras As String, cel As String, com As String, msg As String, aliascompress As String, fn As String)
         On Error GoTo lab
         Dim csopsftp As String = csoport.Substring(Len("sftp://"))
-        Dim user, host As String
-        host = csopsftp.Substring(0, InStr(csopsftp, ":") - 1)
+        Dim password, user As String
+        user = csopsftp.Substring(0, InStr(csopsftp, ":") - 1)
         csopsftp = csopsftp.Substring(InStr(csopsftp, ":"))
-        user = csopsftp.Substring(0, InStr(csopsftp, "@") - 1)
+        password = csopsftp.Substring(0, InStr(csopsftp, "@") - 1)
         csopsftp = csopsftp.Substring(InStr(csopsftp, "@"))
-        Dim ut As String
-        ut = csopsftp.Substring(0, InStr(csopsftp, "/") - 1)
+        Dim host As String
+        host = csopsftp.Substring(0, InStr(csopsftp, "/") - 1)
         csopsftp = csopsftp.Substring(InStr(csopsftp, "/"))
-        sftpdownload(ut, host, user, csopsftp & com.Substring(0, InStr(com, ";") - 1).ToUpper & "computer.txt", hovament & "send.txt")
+        sftpdownload(host, user, password, csopsftp & com.Substring(0, InStr(com, ";") - 1).ToUpper & "computer.txt", hovament & "send.txt")
         Dim bf As Short
         bf = FreeFile()
         Dim sf As String
@@ -75,15 +75,15 @@ lab:
         If InStr(sf, "|" & cel & fn & "|") = 0 Then
 
             If aliascompress = "" Then
-                sf = sf & msg & "|" & cel & fn & "|" & (CDate(Date.UtcNow).AddHours(2)) & "|" & username & "|" & forras & "|" & "False|"
+                sf = sf & msg & "|" & cel & fn & "|" & Date.UtcNow.AddHours(2) & "|" & username & "|" & forras & "|" & "False|"
             Else
-                sf = sf & msg & "|" & cel & fn & "|" & (CDate(Date.UtcNow).AddHours(2)) & "|" & username & "|" & aliascompress & "|" & "True|"
+                sf = sf & msg & "|" & cel & fn & "|" & Date.UtcNow.AddHours(2) & "|" & username & "|" & aliascompress & "|" & "True|"
             End If
             bf = FreeFile()
             FileOpen(bf, hovament & "send.txt", OpenMode.Output)
             PrintLine(bf, sf)
             FileClose(bf)
-            sftpupload(ut, host, user, csopsftp & com.Substring(0, InStr(com, ";") - 1).ToUpper & "computer.txt", hovament & "send.txt")
+            sftpupload(host, user, password, csopsftp & com.Substring(0, InStr(com, ";") - 1).ToUpper & "computer.txt", hovament & "send.txt")
         End If
         If Not com.Substring(InStr(com, ";")) = "" Then
             trysend2(forras, cel, com.Substring(InStr(com, ";")), msg, aliascompress, fn)

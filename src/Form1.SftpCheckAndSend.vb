@@ -15,13 +15,13 @@ Partial Public Class Form1
         alistbox1 = New ListBox
         label7 = New Label
         Dim temp As String = csoport.Substring(Len("sftp://"))
-        Dim username As String = temp.Substring(0, InStr(temp, ":") - 1)
+        Dim user As String = temp.Substring(0, InStr(temp, ":") - 1)
         temp = temp.Substring(InStr(temp, ":"))
         Dim password As String = temp.Substring(0, InStr(temp, "@") - 1)
         temp = temp.Substring(InStr(temp, "@"))
-        Dim server As String = temp.Substring(0, InStr(temp, "/") - 1)
+        Dim host As String = temp.Substring(0, InStr(temp, "/") - 1)
         temp = temp.Substring(InStr(temp, "/"))
-        sftpdownload(server, username, password, temp & Me.username & "computer.txt", hovament + "check.txt")
+        sftpdownload(host, user, password, temp & Me.username & "computer.txt", hovament + "check.txt")
         Dim a As Short = FreeFile()
         FileOpen(a, hovament + "check.txt", OpenMode.Input)
         Dim snd As String
@@ -50,13 +50,13 @@ Partial Public Class Form1
             snd = snd.Substring(InStr(snd, "|"))
             senders.Add(snd.Substring(0, InStr(snd, "|") - 1))
             snd = snd.Substring(InStr(snd, "|"))
-            Dim wait As String = snd.Substring(0, InStr(snd, "|") - 1)
-            forras.Add(wait)
+            Dim sourcename As String = snd.Substring(0, InStr(snd, "|") - 1)
+            forras.Add(sourcename)
             snd = snd.Substring(InStr(snd, "|"))
-            While wait.Contains(IO.Path.DirectorySeparatorChar)
-                wait = wait.Substring(InStr(wait, IO.Path.DirectorySeparatorChar))
+            While sourcename.Contains(IO.Path.DirectorySeparatorChar)
+                sourcename = sourcename.Substring(InStr(sourcename, IO.Path.DirectorySeparatorChar))
             End While
-            alistbox1.Items.Add(wait)
+            alistbox1.Items.Add(sourcename)
             compress.Add(snd.Substring(0, InStr(snd, "|") - 1))
             snd = snd.Substring(InStr(snd, "|"))
         End While
@@ -68,17 +68,17 @@ Partial Public Class Form1
                     snd = LineInput(a)
                 End If
                 FileClose(a)
-                Dim temp2 As String
+                Dim rules As String
                 Dim done As Boolean
                 Dim downloadbegin As Boolean
                 Dim count As UInteger
-                temp2 = snd
+                rules = snd
                 Dim vmi As Integer = 0
                 ' The For bound is read once, so this runs once per record in the original list.
                 ' Because records get removed inside the loop, vmi tracks the current 1-based
                 ' position separately from i.
                 For i As Integer = 1 To forras.Count
-                    snd = temp2
+                    snd = rules
                     vmi = vmi + 1
                     ' An accept.sav entry is source|sender|destination|. An empty destination
                     ' falls back to label7.Text.
@@ -123,33 +123,33 @@ Partial Public Class Form1
                         ' here makes the next pass read that record rather than skip it.
                         vmi = vmi - 1
                     Else
-                        Dim wait As String = forras(vmi)
-                        Dim wait2 As String = ""
-                        While wait.Contains(IO.Path.DirectorySeparatorChar)
-                            wait2 = wait2 + wait.Substring(0, InStr(wait, IO.Path.DirectorySeparatorChar))
-                            wait = wait.Substring(InStr(wait, IO.Path.DirectorySeparatorChar))
+                        Dim sourcename As String = forras(vmi)
+                        Dim prefix As String = ""
+                        While sourcename.Contains(IO.Path.DirectorySeparatorChar)
+                            prefix = prefix + sourcename.Substring(0, InStr(sourcename, IO.Path.DirectorySeparatorChar))
+                            sourcename = sourcename.Substring(InStr(sourcename, IO.Path.DirectorySeparatorChar))
                             ' Tries each folder prefix of the source path, shortest first. For
                             ' C:\a\b\f.txt that is C:\, then C:\a\, then C:\a\b\. The leading "|"
                             ' only matches an accept.sav entry that starts exactly at a field
                             ' boundary.
-                            If ("|" & snd).Contains("|" & wait2 & "|" & senders(vmi) & "|") Then
-                                snd = snd.Substring(InStr(snd, wait2 & "|" & senders(vmi) & "|") + Len(wait2 & "|" & senders(vmi)))
+                            If ("|" & snd).Contains("|" & prefix & "|" & senders(vmi) & "|") Then
+                                snd = snd.Substring(InStr(snd, prefix & "|" & senders(vmi) & "|") + Len(prefix & "|" & senders(vmi)))
                                 Dim celmappa As String = snd.Substring(0, InStr(snd, "|") - 1)
                                 ' The part of the source path below the matched prefix is
                                 ' re-rooted under the saved folder. For example, prefix C:\a\ with
                                 ' folder D:\in turns C:\a\b\f.txt into D:\in\b\f.txt.
-                                Dim counte As String = celmappa + IO.Path.DirectorySeparatorChar + forras(vmi).ToString.Substring(Len(wait2))
+                                Dim cel As String = celmappa + IO.Path.DirectorySeparatorChar + forras(vmi).ToString.Substring(Len(prefix))
                                 ' If the built path resolves outside the saved folder, for example
                                 ' through "..", the record is left in the list untouched.
-                                If Not mappanbelul(celmappa, counte) Then Exit While
+                                If Not mappanbelul(celmappa, cel) Then Exit While
                                 done = True
-                                If My.Computer.FileSystem.FileExists(counte) AndAlso FileDateTime(counte) > Convert.ToDateTime(times(vmi)) AndAlso MsgBox("A letöltés célján már létezik egy olyan fájl, ami később lett módosítva, mint amit most le szeretne tölteni. " + counte & vbCrLf & "Mindenképpen felül szeretné írni a fájlt?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Fájlküldés") = MsgBoxResult.No Then
+                                If My.Computer.FileSystem.FileExists(cel) AndAlso FileDateTime(cel) > Convert.ToDateTime(times(vmi)) AndAlso MsgBox("A letöltés célján már létezik egy olyan fájl, ami később lett módosítva, mint amit most le szeretne tölteni. " + cel & vbCrLf & "Mindenképpen felül szeretné írni a fájlt?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Fájlküldés") = MsgBoxResult.No Then
                                 Else
                                     If downloadbegin = False Then
                                         downloadbegin = True
                                         Me.downloadbegin = True
                                     End If
-                                    accept.letolt(files(vmi), counte, compress(vmi), vmi)
+                                    accept.letolt(files(vmi), cel, compress(vmi), vmi)
                                     count = count + 1
                                 End If
                                 files.Remove(vmi)
@@ -185,7 +185,7 @@ Partial Public Class Form1
                     FileOpen(a, hovament + "send.txt", OpenMode.Output)
                     PrintLine(a, snd)
                     FileClose(a)
-                    sftpupload(server, username, password, temp & Me.username & "computer.txt", hovament + "send.txt")
+                    sftpupload(host, user, password, temp & Me.username & "computer.txt", hovament + "send.txt")
                     check2()
                     Exit Sub
                 End If
@@ -200,7 +200,7 @@ hiba:
             FileOpen(a, hovament + "check.txt", OpenMode.Output)
             PrintLine(a, "")
             FileClose(a)
-            sftpupload(server, username, password, temp & Me.username & "computer.txt", hovament + "check.txt")
+            sftpupload(host, user, password, temp & Me.username & "computer.txt", hovament + "check.txt")
         End If
     End Sub
 
@@ -267,22 +267,21 @@ hiba:
                 fileneve = fileneve.Substring(InStr(fileneve, IO.Path.DirectorySeparatorChar))
             End While
             Dim cel2 As String = cel
-            ' Going by the order of the arguments passed to sftpupload, cel is
-            ' user:password@host/folder/. Here protocol holds the user and username holds the
-            ' host. The folder must end in "/" because the file name is appended directly.
-            Dim protocol As String = cel.Substring(0, InStr(cel, ":") - 1)
+            ' cel is user:password@host/folder/. The folder must end in "/" because the file name
+            ' is appended directly.
+            Dim user As String = cel.Substring(0, InStr(cel, ":") - 1)
             cel = cel.Substring(InStr(cel, ":"))
             Dim password As String = cel.Substring(0, InStr(cel, "@") - 1)
             cel = cel.Substring(InStr(cel, "@"))
-            Dim username As String = cel.Substring(0, InStr(cel, "/") - 1)
+            Dim host As String = cel.Substring(0, InStr(cel, "/") - 1)
             cel = cel.Substring(InStr(cel, "/"))
-            sftpupload(username, protocol, password, cel + fileneve, forras)
+            sftpupload(host, user, password, cel + fileneve, forras)
             ' com always ends in ";" here, so the recipient count equals the number of ";". For
             ' example, "pc1;pc2;" gives 2. The count is uploaded next to the file only when it is
             ' at least 1.
             If com.Split(";").Length - 1 > 0 Then
                 My.Computer.FileSystem.WriteAllText(hovament + "hanyembernekkuldi.txt", com.Split(";").Length - 1, False)
-                sftpupload(username, protocol, password, cel + fileneve + ".hanyembernekkuldi", hovament + "hanyembernekkuldi.txt")
+                sftpupload(host, user, password, cel + fileneve + ".hanyembernekkuldi", hovament + "hanyembernekkuldi.txt")
             End If
             Dim tartalom As String = ""
             ' Only the first line of the installed report is carried over. The recipients are

@@ -51,13 +51,13 @@ Public Class accept
             MsgBox("Ki kell választani, hogy melyik fájlt szeretné fogadni.", MsgBoxStyle.Critical, "Hiba")
             Exit Sub
         End If
-        Dim ing As String
+        Dim rules As String
         If CheckBox2.Checked Then
             If My.Computer.FileSystem.FileExists(Form1.hovament + "accept.sav") Then
                 Dim file1 As Int16 = FreeFile()
                 FileOpen(file1, Form1.hovament + "accept.sav", OpenMode.Input)
                 If Not EOF(file1) Then
-                    ing = LineInput(file1)
+                    rules = LineInput(file1)
                 End If
                 FileClose(file1)
             End If
@@ -66,10 +66,10 @@ Public Class accept
             Label7.Text = forras(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
             Label5.Text = senders(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
             If CheckBox2.Checked Then
-                ing = ing + Label7.Text + "|" + Label5.Text + "|"
+                rules = rules + Label7.Text + "|" + Label5.Text + "|"
             End If
             If CheckBox1.Checked Then
-                ing = ing + "|"
+                rules = rules + "|"
                 If My.Computer.FileSystem.FileExists(Label7.Text) Then
                     If DateTime.Compare(FileDateTime(Label7.Text), Convert.ToDateTime(times(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1))) = 1 Then
                         If MsgBox("A letöltés célján már létezik egy olyan fájl, ami később lett módosítva, mint amit most le szeretne tölteni. " + Label7.Text + vbCrLf + "Mindenképpen felül szeretné írni a fájlt?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Fájlküldés") = MsgBoxResult.No Then
@@ -80,14 +80,14 @@ Public Class accept
                 ' A file that did not arrive stays offered.
                 If Not letolt(files(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1), Label7.Text, CBool(compress(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)), ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1) Then GoTo kov3
                 Dim ext As String = Label7.Text
-                Dim larr As Byte = 0
+                Dim dots As Byte = 0
                 While InStr(ext, ".") <> 0
                     ext = ext.Substring(InStr(ext, "."))
-                    larr = larr + 1
+                    dots = dots + 1
                 End While
                 ext = Label7.Text
-                If larr > 1 Then
-                    ext = ext.Substring(0, Len(ext) - larr - 2)
+                If dots > 1 Then
+                    ext = ext.Substring(0, Len(ext) - dots - 2)
                 End If
 kov:
             Else
@@ -99,10 +99,10 @@ kov:
                 SaveFileDialog1.ShowDialog()
                 ' Cancelled: this file and the rest stay, without the rule begun for this one.
                 If SaveFileDialog1.FileName = tmpfile Then
-                    If CheckBox2.Checked Then ing = ing.Substring(0, Len(ing) - Len(Label7.Text + "|" + Label5.Text + "|"))
+                    If CheckBox2.Checked Then rules = rules.Substring(0, Len(rules) - Len(Label7.Text + "|" + Label5.Text + "|"))
                     Exit For
                 End If
-                ing = ing + SaveFileDialog1.FileName + "|"
+                rules = rules + SaveFileDialog1.FileName + "|"
                 If My.Computer.FileSystem.FileExists(SaveFileDialog1.FileName) Then
                     If DateTime.Compare(FileDateTime(SaveFileDialog1.FileName), Convert.ToDateTime(times(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1))) = 1 Then
                         If MsgBox("A letöltés célján már létezik egy olyan fájl, ami később lett módosítva, mint amit most le szeretne tölteni. " + SaveFileDialog1.FileName + vbCrLf + "Mindenképpen felül szeretné írni a fájlt?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Fájlküldés") = MsgBoxResult.No Then
@@ -125,31 +125,31 @@ kov3:
         If CheckBox2.Checked Then
             Dim file1 As Int16 = FreeFile()
             FileOpen(file1, Form1.hovament + "accept.sav", OpenMode.Output)
-            PrintLine(file1, ing)
+            PrintLine(file1, rules)
             FileClose(file1)
         End If
-        Dim massage As String
+        Dim remaining As String
         For i = 0 To ListBox1.Items.Count - 1
-            massage = massage & msg(i + 1) & "|"
-            massage = massage & files(i + 1) & "|"
-            massage = massage & times(i + 1) & "|"
-            massage = massage & senders(i + 1) & "|"
-            massage = massage & forras(i + 1) & "|"
-            massage = massage & compress(i + 1) & "|"
+            remaining = remaining & msg(i + 1) & "|"
+            remaining = remaining & files(i + 1) & "|"
+            remaining = remaining & times(i + 1) & "|"
+            remaining = remaining & senders(i + 1) & "|"
+            remaining = remaining & forras(i + 1) & "|"
+            remaining = remaining & compress(i + 1) & "|"
         Next
         Dim file2 As Int16 = FreeFile()
         FileOpen(file2, Form1.hovament + "send.txt", OpenMode.Output)
-        PrintLine(file2, massage)
+        PrintLine(file2, remaining)
         FileClose(file2)
         If Form1.csoport.StartsWith("s") Then
             Dim tmpnev As String = Form1.csoport.Substring(Len("sftp://"))
-            Dim portnum As String = tmpnev.Substring(0, InStr(tmpnev, ":") - 1)
+            Dim user As String = tmpnev.Substring(0, InStr(tmpnev, ":") - 1)
             tmpnev = tmpnev.Substring(InStr(tmpnev, ":"))
             Dim jelszo As String = tmpnev.Substring(0, InStr(tmpnev, "@") - 1)
             tmpnev = tmpnev.Substring(InStr(tmpnev, "@"))
-            Dim ip As String = tmpnev.Substring(0, InStr(tmpnev, "/") - 1)
+            Dim host As String = tmpnev.Substring(0, InStr(tmpnev, "/") - 1)
             tmpnev = tmpnev.Substring(InStr(tmpnev, "/"))
-            Form1.sftpupload(ip, portnum, jelszo, tmpnev & Form1.username & "computer.txt", Form1.hovament + "send.txt")
+            Form1.sftpupload(host, user, jelszo, tmpnev & Form1.username & "computer.txt", Form1.hovament + "send.txt")
         Else
             My.Computer.Network.UploadFile(Form1.hovament + "send.txt", Form1.csoport & Form1.username & "computer.txt")
         End If
@@ -167,13 +167,13 @@ kov3:
         For i = ListBox1.SelectedItems.Count - 1 To 0 Step -1
             If Not files(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1).ToString.StartsWith("ftp") Then
                 Dim tmpnev As String = files(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1).ToString
-                Dim portnum As String = tmpnev.Substring(0, InStr(tmpnev, ":") - 1)
+                Dim user As String = tmpnev.Substring(0, InStr(tmpnev, ":") - 1)
                 tmpnev = tmpnev.Substring(InStr(tmpnev, ":"))
                 Dim jelszo As String = tmpnev.Substring(0, InStr(tmpnev, "@") - 1)
                 tmpnev = tmpnev.Substring(InStr(tmpnev, "@"))
-                Dim ip As String = tmpnev.Substring(0, InStr(tmpnev, "/") - 1)
+                Dim host As String = tmpnev.Substring(0, InStr(tmpnev, "/") - 1)
                 tmpnev = tmpnev.Substring(InStr(tmpnev, "/"))
-                Dim connectdetails As New Jscape.Ssh.SshParameters(ip, portnum, jelszo)
+                Dim connectdetails As New Jscape.Ssh.SshParameters(host, user, jelszo)
                 Dim sshclient As New Jscape.Sftp.Sftp(connectdetails)
                 sshclient.LicenseKey = Form1.sshlicense
                 Dim szam As String
@@ -201,28 +201,28 @@ kov3:
             compress.Remove(ListBox1.Items.IndexOf(ListBox1.SelectedItems(i)) + 1)
             ListBox1.Items.Remove(ListBox1.SelectedItems(i))
         Next
-        Dim massage As String
+        Dim remaining As String
         For i = 0 To ListBox1.Items.Count - 1
-            massage = massage & msg(i + 1) & "|"
-            massage = massage & files(i + 1) & "|"
-            massage = massage & times(i + 1) & "|"
-            massage = massage & senders(i + 1) & "|"
-            massage = massage & forras(i + 1) & "|"
-            massage = massage & compress(i + 1) & "|"
+            remaining = remaining & msg(i + 1) & "|"
+            remaining = remaining & files(i + 1) & "|"
+            remaining = remaining & times(i + 1) & "|"
+            remaining = remaining & senders(i + 1) & "|"
+            remaining = remaining & forras(i + 1) & "|"
+            remaining = remaining & compress(i + 1) & "|"
         Next
         Dim file2 As Int16 = FreeFile()
         FileOpen(file2, Form1.hovament + "send.txt", OpenMode.Output)
-        PrintLine(file2, massage)
+        PrintLine(file2, remaining)
         FileClose(file2)
         If Form1.csoport.StartsWith("s") Then
             Dim tmpnev As String = Form1.csoport.Substring(Len("sftp://"))
-            Dim portnum As String = tmpnev.Substring(0, InStr(tmpnev, ":") - 1)
+            Dim user As String = tmpnev.Substring(0, InStr(tmpnev, ":") - 1)
             tmpnev = tmpnev.Substring(InStr(tmpnev, ":"))
             Dim jelszo As String = tmpnev.Substring(0, InStr(tmpnev, "@") - 1)
             tmpnev = tmpnev.Substring(InStr(tmpnev, "@"))
-            Dim ip As String = tmpnev.Substring(0, InStr(tmpnev, "/") - 1)
+            Dim host As String = tmpnev.Substring(0, InStr(tmpnev, "/") - 1)
             tmpnev = tmpnev.Substring(InStr(tmpnev, "/"))
-            Form1.sftpupload(ip, portnum, jelszo, tmpnev & Form1.username & "computer.txt", Form1.hovament + "send.txt")
+            Form1.sftpupload(host, user, jelszo, tmpnev & Form1.username & "computer.txt", Form1.hovament + "send.txt")
         Else
             My.Computer.Network.UploadFile(Form1.hovament + "send.txt", Form1.csoport & Form1.username & "computer.txt")
         End If
@@ -262,20 +262,20 @@ kov3:
             letolt2(i, hova, compress)
             Return True
         End If
-        On Error GoTo naha
+        On Error GoTo hiba
         Dim filename As String = hova
-        Dim conv As String
+        Dim folder As String
         While InStr(filename, IO.Path.DirectorySeparatorChar) <> 0
-            conv = conv + filename.Substring(0, InStr(filename, IO.Path.DirectorySeparatorChar))
+            folder = folder + filename.Substring(0, InStr(filename, IO.Path.DirectorySeparatorChar))
             filename = filename.Substring(InStr(filename, IO.Path.DirectorySeparatorChar))
         End While
-        Dim conv2 As String
+        Dim basename As String
         Dim nevresz As String = filename
         While InStr(nevresz, ".") <> 0
-            conv2 = conv2 + nevresz.Substring(0, InStr(nevresz, "."))
+            basename = basename + nevresz.Substring(0, InStr(nevresz, "."))
             nevresz = nevresz.Substring(InStr(nevresz, "."))
         End While
-        If conv2 <> "" Then conv2 = conv2.Substring(0, Len(conv2) - 1)
+        If basename <> "" Then basename = basename.Substring(0, Len(basename) - 1)
         If Not My.Computer.FileSystem.DirectoryExists(hova.Substring(0, InStrRev(hova, IO.Path.DirectorySeparatorChar) - 1)) Then
             My.Computer.FileSystem.CreateDirectory(hova.Substring(0, InStrRev(hova, IO.Path.DirectorySeparatorChar) - 1))
         End If
@@ -284,14 +284,14 @@ kov3:
         End If
         If honnan.StartsWith("ftp") = False Then
             Dim nev As String = honnan
-            Dim portnum As String = nev.Substring(0, InStr(nev, ":") - 1)
+            Dim user As String = nev.Substring(0, InStr(nev, ":") - 1)
             nev = nev.Substring(InStr(nev, ":"))
             Dim jelszo As String = nev.Substring(0, InStr(nev, "@") - 1)
             nev = nev.Substring(InStr(nev, "@"))
-            Dim ip As String = nev.Substring(0, InStr(nev, "/") - 1)
+            Dim host As String = nev.Substring(0, InStr(nev, "/") - 1)
             nev = nev.Substring(InStr(nev, "/"))
             Dim aktszam As String
-            Dim connectdetails As New Jscape.Ssh.SshParameters(ip, portnum, jelszo)
+            Dim connectdetails As New Jscape.Ssh.SshParameters(host, user, jelszo)
             Dim sshclient As New Jscape.Sftp.Sftp(connectdetails)
             sshclient.LicenseKey = Form1.sshlicense
             sshclient.Connect()
@@ -312,7 +312,7 @@ kov3:
         End If
         If compress = True Then
             Form1.delifinside(hova.Substring(0, InStrRev(hova, ".") - 1), 920000000000000L)
-            Shell(Chr(34) + Form1.hovament + "7za" + Chr(34) + " x " + Chr(34) + Form1.hovament + "Temp\" + filename + Chr(34) + " -o" + Chr(34) + conv + Chr(34) + " -y", AppWinStyle.Hide, True)
+            Shell(Chr(34) + Form1.hovament + "7za" + Chr(34) + " x " + Chr(34) + Form1.hovament + "Temp\" + filename + Chr(34) + " -o" + Chr(34) + folder + Chr(34) + " -y", AppWinStyle.Hide, True)
             Form1.delifinside(hova, 50000000L)
         Else
             Form1.delifinside(hova, 920000000000000L)
@@ -321,11 +321,11 @@ kov3:
         End If
         My.Computer.FileSystem.DeleteDirectory(Form1.hovament + "Temp", FileIO.DeleteDirectoryOption.DeleteAllContents)
         Return True
-naha:
+hiba:
         MsgBox("A letöltés megszakadt.", MsgBoxStyle.Critical, "Letöltés")
     End Function
     Public Sub letolt2(ByVal i As Integer, ByVal hova As String, ByVal compress As Boolean)
-        On Error GoTo intermedier
+        On Error GoTo hiba
         ' Recorded before asking: BackgroundWorker1 reads the record as soon as the file arrives.
         Dim elso As Boolean = Form1.pendingdownloads = ""
         ' BackgroundWorker1 takes records off the front at the same time.
@@ -336,7 +336,7 @@ naha:
             Form1.ClientSocket.Send(Encoding.UTF8.GetBytes("receive" & i & "|"))
         End If
         Exit Sub
-intermedier:
+hiba:
         MsgBox("A letöltés megszakadt.", MsgBoxStyle.Critical, "Letöltés")
     End Sub
 End Class
