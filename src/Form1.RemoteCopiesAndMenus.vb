@@ -13,111 +13,111 @@ Partial Public Class Form1
     Public Sub DeleteRemoteBackups()
         On Error Resume Next
         Dim i As Integer
-        Dim fstipust As String
-        Dim fstipusc As String
-        Dim fstipusd As String
-        Dim fstipuse As String
-        Dim romail As String
-        Dim ftserv As String
+        Dim fileentry As String
+        Dim hely As String
+        Dim archivetype As String
+        Dim folderentry As String
+        Dim password As String
+        Dim host As String
         Dim fname As String
-        Dim fncopy As String
+        Dim remotename As String
         Dim myParameters As SshParameters
-        Dim pwl As String
-        Dim fsf As Sftp
+        Dim user As String
+        Dim client As Sftp
         If delf = True Then
             For i = 0 To ListBox3.SelectedItems.Count - 1
-                fstipust = _fileEntries.Items(ListBox3.Items.IndexOf(ListBox3.SelectedItems.Item(i)))
-                fstipust = fstipust.Substring(InStr(fstipust, "|"))
-                fstipust = fstipust.Substring(InStr(fstipust, "|"))
-                fstipust = fstipust.Substring(InStr(fstipust, "|"))
-                fstipust = fstipust.Substring(InStr(fstipust, "|"))
-                If CStr((fstipust.Substring(0, InStr(fstipust, "|") - 1))) Then
-                    fstipust = fstipust.Substring(InStr(fstipust, "|"))
-                    fstipust = fstipust.Substring(InStr(fstipust, "|"))
-                    fstipusc = fstipust.Substring(0, InStr(fstipust, "|") - 1)
-                    fstipust = fstipust.Substring(InStr(fstipust, "|"))
-                    pwl = fstipusc.Substring(0, InStr(fstipusc, ":") - 1)
-                    fstipusc = fstipusc.Substring(InStr(fstipusc, ":"))
-                    romail = fstipusc.Substring(0, InStr(fstipusc, "@") - 1)
-                    fstipusc = fstipusc.Substring(InStr(fstipusc, "@"))
-                    ftserv = fstipusc.Substring(0, InStr(fstipusc, "/") - 1)
-                    fstipusc = fstipusc.Substring(InStr(fstipusc, "/"))
-                    myParameters = New SshParameters(ftserv, pwl, romail)
-                    fsf = New Sftp(myParameters)
-                    fsf.LicenseKey = sshlicense
-                    fsf.Connect()
+                fileentry = _fileEntries.Items(ListBox3.Items.IndexOf(ListBox3.SelectedItems.Item(i)))
+                fileentry = fileentry.Substring(InStr(fileentry, "|"))
+                fileentry = fileentry.Substring(InStr(fileentry, "|"))
+                fileentry = fileentry.Substring(InStr(fileentry, "|"))
+                fileentry = fileentry.Substring(InStr(fileentry, "|"))
+                If fileentry.Substring(0, InStr(fileentry, "|") - 1) Then
+                    fileentry = fileentry.Substring(InStr(fileentry, "|"))
+                    fileentry = fileentry.Substring(InStr(fileentry, "|"))
+                    hely = fileentry.Substring(0, InStr(fileentry, "|") - 1)
+                    fileentry = fileentry.Substring(InStr(fileentry, "|"))
+                    user = hely.Substring(0, InStr(hely, ":") - 1)
+                    hely = hely.Substring(InStr(hely, ":"))
+                    password = hely.Substring(0, InStr(hely, "@") - 1)
+                    hely = hely.Substring(InStr(hely, "@"))
+                    host = hely.Substring(0, InStr(hely, "/") - 1)
+                    hely = hely.Substring(InStr(hely, "/"))
+                    myParameters = New SshParameters(host, user, password)
+                    client = New Sftp(myParameters)
+                    client.LicenseKey = sshlicense
+                    client.Connect()
                     fname = ListBox3.SelectedItems.Item(i)
-                    If CStr((fstipust.Substring(0, InStr(fstipust, "|") - 1))) Then
-                        fstipust = fstipust.Substring(InStr(fstipust, "|"))
-                        fstipusd = fstipust.Substring(0, InStr(fstipust, "|") - 1)
-                        fstipust = fstipust.Substring(InStr(fstipust, "|"))
-                        fncopy = hovament & "Temp\" & fname & "." & fstipusd
-                        Do Until InStr(fncopy, "\") = 0
-                            fncopy = fncopy.Substring(InStr(fncopy, "\"))
+                    If fileentry.Substring(0, InStr(fileentry, "|") - 1) Then
+                        fileentry = fileentry.Substring(InStr(fileentry, "|"))
+                        archivetype = fileentry.Substring(0, InStr(fileentry, "|") - 1)
+                        fileentry = fileentry.Substring(InStr(fileentry, "|"))
+                        remotename = hovament & "Temp\" & fname & "." & archivetype
+                        Do Until InStr(remotename, "\") = 0
+                            remotename = remotename.Substring(InStr(remotename, "\"))
                         Loop
                     Else
-                        fstipust = fstipust.Substring(InStr(fstipust, "|"))
-                        fstipusd = ""
-                        fstipust = fstipust.Substring(InStr(fstipust, "|"))
-                        fncopy = fname
+                        fileentry = fileentry.Substring(InStr(fileentry, "|"))
+                        archivetype = ""
+                        fileentry = fileentry.Substring(InStr(fileentry, "|"))
+                        remotename = fname
                     End If
-                    fsf.DeleteFile(fstipusc & fncopy)
-                    fsf.Disconnect()
+                    client.DeleteFile(hely & remotename)
+                    client.Disconnect()
                 End If
             Next
         Else
             For i = 0 To ListBox2.SelectedItems.Count - 1
-                fstipuse = _folderEntries.Items(ListBox2.Items.IndexOf(ListBox2.SelectedItems.Item(i)))
-                fstipuse = fstipuse.Substring(InStr(fstipuse, "|"))
-                fstipuse = fstipuse.Substring(InStr(fstipuse, "|"))
-                fstipuse = fstipuse.Substring(InStr(fstipuse, "|"))
-                fstipuse = fstipuse.Substring(InStr(fstipuse, "|"))
-                If CStr((fstipuse.Substring(0, InStr(fstipuse, "|") - 1))) Then
-                    fstipuse = fstipuse.Substring(InStr(fstipuse, "|"))
-                    fstipuse = fstipuse.Substring(InStr(fstipuse, "|"))
-                    fstipusc = fstipuse.Substring(0, InStr(fstipuse, "|") - 1)
-                    fstipuse = fstipuse.Substring(InStr(fstipuse, "|"))
-                    pwl = fstipusc.Substring(0, InStr(fstipusc, ":") - 1)
-                    fstipusc = fstipusc.Substring(InStr(fstipusc, ":"))
-                    romail = fstipusc.Substring(0, InStr(fstipusc, "@") - 1)
-                    fstipusc = fstipusc.Substring(InStr(fstipusc, "@"))
-                    ftserv = fstipusc.Substring(0, InStr(fstipusc, "/") - 1)
-                    fstipusc = fstipusc.Substring(InStr(fstipusc, "/"))
-                    myParameters = New SshParameters(ftserv, pwl, romail)
-                    fsf = New Sftp(myParameters)
-                    fsf.LicenseKey = sshlicense
-                    fsf.Connect()
+                folderentry = _folderEntries.Items(ListBox2.Items.IndexOf(ListBox2.SelectedItems.Item(i)))
+                folderentry = folderentry.Substring(InStr(folderentry, "|"))
+                folderentry = folderentry.Substring(InStr(folderentry, "|"))
+                folderentry = folderentry.Substring(InStr(folderentry, "|"))
+                folderentry = folderentry.Substring(InStr(folderentry, "|"))
+                If folderentry.Substring(0, InStr(folderentry, "|") - 1) Then
+                    folderentry = folderentry.Substring(InStr(folderentry, "|"))
+                    folderentry = folderentry.Substring(InStr(folderentry, "|"))
+                    hely = folderentry.Substring(0, InStr(folderentry, "|") - 1)
+                    folderentry = folderentry.Substring(InStr(folderentry, "|"))
+                    user = hely.Substring(0, InStr(hely, ":") - 1)
+                    hely = hely.Substring(InStr(hely, ":"))
+                    password = hely.Substring(0, InStr(hely, "@") - 1)
+                    hely = hely.Substring(InStr(hely, "@"))
+                    host = hely.Substring(0, InStr(hely, "/") - 1)
+                    hely = hely.Substring(InStr(hely, "/"))
+                    myParameters = New SshParameters(host, user, password)
+                    client = New Sftp(myParameters)
+                    client.LicenseKey = sshlicense
+                    client.Connect()
                     Dim myDirectoryFiles As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
                     myDirectoryFiles = My.Computer.FileSystem.GetFiles(ListBox2.SelectedItems.Item(i), FileIO.SearchOption.SearchAllSubDirectories)
                     Dim j As Integer
-                    Dim fstipusf As String = fstipuse
+                    Dim savedentry As String = folderentry
                     For j = 0 To myDirectoryFiles.Count - 1
-                        fstipuse = fstipusf
-                        fncopy = myDirectoryFiles.Item(j)
-                        Do Until InStr(fncopy, IO.Path.DirectorySeparatorChar) = 0
-                            fncopy = fncopy.Substring(InStr(fncopy, IO.Path.DirectorySeparatorChar))
+                        folderentry = savedentry
+                        remotename = myDirectoryFiles.Item(j)
+                        Do Until InStr(remotename, IO.Path.DirectorySeparatorChar) = 0
+                            remotename = remotename.Substring(InStr(remotename, IO.Path.DirectorySeparatorChar))
                         Loop
-                        If CStr((fstipuse.Substring(0, InStr(fstipuse, "|") - 1))) Then
-                            fstipuse = fstipuse.Substring(InStr(fstipuse, "|"))
-                            fstipusd = fstipuse.Substring(0, InStr(fstipuse, "|") - 1)
-                            fstipuse = fstipuse.Substring(InStr(fstipuse, "|"))
-                            fncopy = hovament & "Temp\" & fncopy & "." & fstipusd
-                            Do Until InStr(fncopy, "\") = 0
-                                fncopy = fncopy.Substring(InStr(fncopy, "\"))
+                        If folderentry.Substring(0, InStr(folderentry, "|") - 1) Then
+                            folderentry = folderentry.Substring(InStr(folderentry, "|"))
+                            archivetype = folderentry.Substring(0, InStr(folderentry, "|") - 1)
+                            folderentry = folderentry.Substring(InStr(folderentry, "|"))
+                            remotename = hovament & "Temp\" & remotename & "." & archivetype
+                            Do Until InStr(remotename, "\") = 0
+                                remotename = remotename.Substring(InStr(remotename, "\"))
                             Loop
                         Else
-                            fstipuse = fstipuse.Substring(InStr(fstipuse, "|"))
-                            fstipusd = ""
-                            fstipuse = fstipuse.Substring(InStr(fstipuse, "|"))
-                            fncopy = myDirectoryFiles.Item(j)
-                            Do Until InStr(fncopy, IO.Path.DirectorySeparatorChar) = 0
-                                fncopy = fncopy.Substring(InStr(fncopy, IO.Path.DirectorySeparatorChar))
+                            folderentry = folderentry.Substring(InStr(folderentry, "|"))
+                            archivetype = ""
+                            folderentry = folderentry.Substring(InStr(folderentry, "|"))
+                            remotename = myDirectoryFiles.Item(j)
+                            Do Until InStr(remotename, IO.Path.DirectorySeparatorChar) = 0
+                                remotename = remotename.Substring(InStr(remotename, IO.Path.DirectorySeparatorChar))
                             Loop
 
                         End If
-                        fsf.DeleteFile(fstipusc & fncopy)
+                        client.DeleteFile(hely & remotename)
                     Next
-                    fsf.Disconnect()
+                    client.Disconnect()
                 End If
             Next
         End If
@@ -227,7 +227,7 @@ Partial Public Class Form1
             figyel.CheckBox4.Enabled = False
             figyel.ShowDialog()
             If figyel.DialogResult = Windows.Forms.DialogResult.Cancel Then Exit Sub
-            _fileEntries.Items.Item(ListBox3.SelectedIndex) = CStr(figyel.CheckBox1.Checked) & "|" & figyel.Label2.Text & "|" & CStr(figyel.CheckBox2.Checked) & "|" & figyel.Label3.Text & "|" & CStr(figyel.CheckBox3.Checked) & "|" & CStr(figyel.CheckBox5.Checked) & "|" & figyel.TextBox1.Text & "|" & CStr(figyel.CheckBox7.Checked) & "|" & figyel.ComboBox1.SelectedItem & "|" & figyel.TextBox6.Text & "|" & figyel.TextBox5.Text & "|"
+            _fileEntries.Items.Item(ListBox3.SelectedIndex) = figyel.CheckBox1.Checked & "|" & figyel.Label2.Text & "|" & figyel.CheckBox2.Checked & "|" & figyel.Label3.Text & "|" & figyel.CheckBox3.Checked & "|" & figyel.CheckBox5.Checked & "|" & figyel.TextBox1.Text & "|" & figyel.CheckBox7.Checked & "|" & figyel.ComboBox1.SelectedItem & "|" & figyel.TextBox6.Text & "|" & figyel.TextBox5.Text & "|"
         End If
     End Sub
 
@@ -262,7 +262,7 @@ Partial Public Class Form1
                     End If
                 Next
             End If
-            _folderEntries.Items.Item(ListBox2.SelectedIndex) = CStr(figyel.CheckBox1.Checked) & "|" & figyel.Label2.Text & "|" & CStr(figyel.CheckBox2.Checked) & "|" & figyel.Label3.Text & "|" & CStr(figyel.CheckBox3.Checked) & "|" & CStr(figyel.CheckBox5.Checked) & "|" & figyel.TextBox1.Text & "|" & CStr(figyel.CheckBox7.Checked) & "|" & figyel.ComboBox1.SelectedItem & "|" & figyel.TextBox6.Text & "|" & figyel.TextBox5.Text & "|"
+            _folderEntries.Items.Item(ListBox2.SelectedIndex) = figyel.CheckBox1.Checked & "|" & figyel.Label2.Text & "|" & figyel.CheckBox2.Checked & "|" & figyel.Label3.Text & "|" & figyel.CheckBox3.Checked & "|" & figyel.CheckBox5.Checked & "|" & figyel.TextBox1.Text & "|" & figyel.CheckBox7.Checked & "|" & figyel.ComboBox1.SelectedItem & "|" & figyel.TextBox6.Text & "|" & figyel.TextBox5.Text & "|"
             watcherextensions.Item(ListBox2.SelectedIndex) = fext
             mappafswatchers.Item(ListBox2.SelectedIndex).IncludeSubdirectories = figyel.CheckBox6.Checked
             If ListBox2.Items.Count > 0 And ListBox2.SelectedIndex = -1 Then
@@ -328,10 +328,7 @@ Partial Public Class Form1
     Private Sub LinkLabel13_LinkClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles LinkLabel13.Click
         If checkworker.IsBusy <> True Then
             ' Start the asynchronous operation.
-            If checkworker.IsBusy <> True Then
-                ' Start the asynchronous operation.
-                checkworker.RunWorkerAsync(uname.loggedin)
-            End If
+            checkworker.RunWorkerAsync(uname.loggedin)
         End If
         accept.Show()
         accept.Activate()
