@@ -96,8 +96,8 @@ Partial Public Class Form1
         'a mentesek elkuldese
         Dim currentitem As String = _fileEntries.Items(i)
         ' The entry is pipe-separated: 0 backup flag, 1 backup folder, 2 mirror flag, 3 mirror
-        ' folder, 4 upload flag, 5 skipped, 6 key, 7 compress flag, 8 archive type, 9 jelszo, 10
-        ' mpt. Every field, the last included, is read up to a following "|".
+        ' folder, 4 upload flag, 5 skipped, 6 upload location, 7 compress flag, 8 archive type,
+        ' 9 recipients, 10 message. Every field, the last included, is read up to a following "|".
         If CBool(currentitem.Substring(0, InStr(currentitem, "|") - 1)) Then
             currentitem = currentitem.Substring(InStr(currentitem, "|"))
             ' This marker means the backup goes into the file's own folder, rebuilt from the path
@@ -145,36 +145,36 @@ Partial Public Class Form1
             While InStr(filename, IO.Path.DirectorySeparatorChar) <> 0
                 filename = filename.Substring(InStr(filename, IO.Path.DirectorySeparatorChar))
             End While
-            Dim key As String = currentitem.Substring(0, InStr(currentitem, "|") - 1)
+            Dim hely As String = currentitem.Substring(0, InStr(currentitem, "|") - 1)
             currentitem = currentitem.Substring(InStr(currentitem, "|"))
-            Dim opt As String
-            ' If compression is off or cantcompress is set, opt stays empty and the original file
-            ' is sent as is.
+            Dim archivetype As String
+            ' If compression is off or cantcompress is set, archivetype stays empty and the original
+            ' file is sent as is.
             If CBool(currentitem.Substring(0, InStr(currentitem, "|") - 1)) And cantcompress = False Then
                 currentitem = currentitem.Substring(InStr(currentitem, "|"))
-                opt = currentitem.Substring(0, InStr(currentitem, "|") - 1)
-                ' Field 8 serves both as the 7-Zip -t type and as the archive extension. Style 0
-                ' hides the window, and Wait=True blocks until 7-Zip exits, so the archive exists
+                archivetype = currentitem.Substring(0, InStr(currentitem, "|") - 1)
+                ' Field 8 serves both as the 7-Zip -t type and as the archive extension. The
+                ' window stays hidden, and Wait=True blocks until 7-Zip exits, so the archive exists
                 ' before send runs.
-                Shell(Chr(34) & hovament & "7za" & Chr(34) & " a -t" & opt & " " & Chr(34) & hovament & "Temp\" & ListBox3.Items(i) & "." & currentitem.Substring(0, InStr(currentitem, "|") - 1) & Chr(34) & " " & Chr(34) & ListBox1.Items(i) & Chr(34), 0, True)
+                Shell(Chr(34) & hovament & "7za" & Chr(34) & " a -t" & archivetype & " " & Chr(34) & hovament & "Temp\" & ListBox3.Items(i) & "." & currentitem.Substring(0, InStr(currentitem, "|") - 1) & Chr(34) & " " & Chr(34) & ListBox1.Items(i) & Chr(34), AppWinStyle.Hide, True)
                 currentitem = currentitem.Substring(InStr(currentitem, "|"))
             Else
                 currentitem = currentitem.Substring(InStr(currentitem, "|"))
-                opt = ""
+                archivetype = ""
                 currentitem = currentitem.Substring(InStr(currentitem, "|"))
             End If
-            Dim jelszo As String = currentitem.Substring(0, InStr(currentitem, "|") - 1)
+            Dim recipients As String = currentitem.Substring(0, InStr(currentitem, "|") - 1)
             currentitem = currentitem.Substring(InStr(currentitem, "|"))
-            Dim mpt As String = currentitem.Substring(0, InStr(currentitem, "|") - 1)
+            Dim message As String = currentitem.Substring(0, InStr(currentitem, "|") - 1)
             currentitem = currentitem.Substring(InStr(currentitem, "|"))
-            If opt = "" Then
-                send(f, key, jelszo, mpt, "")
+            If archivetype = "" Then
+                send(f, hely, recipients, message, "")
             Else
                 Dim filename2 As String = f
                 While InStr(filename2, IO.Path.DirectorySeparatorChar) <> 0
                     filename2 = filename2.Substring(InStr(filename2, IO.Path.DirectorySeparatorChar))
                 End While
-                send(hovament & "Temp\" & filename2 & "." & opt, key, jelszo, mpt, f & "." & opt)
+                send(hovament & "Temp\" & filename2 & "." & archivetype, hely, recipients, message, f & "." & archivetype)
             End If
         End If
     End Sub
@@ -230,31 +230,31 @@ Partial Public Class Form1
         If CBool(currentitem.Substring(0, InStr(currentitem, "|") - 1)) Then 'ha klikken van egy ilyen tomoritett masolat
             currentitem = currentitem.Substring(InStr(currentitem, "|"))
             currentitem = currentitem.Substring(InStr(currentitem, "|"))
-            Dim key As String = currentitem.Substring(0, InStr(currentitem, "|") - 1)
+            Dim hely As String = currentitem.Substring(0, InStr(currentitem, "|") - 1)
             currentitem = currentitem.Substring(InStr(currentitem, "|"))
             Dim filename As String = f
             While InStr(filename, IO.Path.DirectorySeparatorChar) <> 0
                 filename = filename.Substring(InStr(filename, IO.Path.DirectorySeparatorChar))
             End While
-            Dim opt As String
+            Dim archivetype As String
             If CBool(currentitem.Substring(0, InStr(currentitem, "|") - 1)) And cantcompress = False Then 'ha kell tomoriteni
                 currentitem = currentitem.Substring(InStr(currentitem, "|"))
-                opt = currentitem.Substring(0, InStr(currentitem, "|") - 1)
-                Shell(Chr(34) & hovament & "7za" & Chr(34) & " a -t" & opt & " " & Chr(34) & hovament & "Temp\" & filename & "." & currentitem.Substring(0, InStr(currentitem, "|") - 1) & Chr(34) & " " & Chr(34) & f & Chr(34), 0, True)
+                archivetype = currentitem.Substring(0, InStr(currentitem, "|") - 1)
+                Shell(Chr(34) & hovament & "7za" & Chr(34) & " a -t" & archivetype & " " & Chr(34) & hovament & "Temp\" & filename & "." & currentitem.Substring(0, InStr(currentitem, "|") - 1) & Chr(34) & " " & Chr(34) & f & Chr(34), AppWinStyle.Hide, True)
                 currentitem = currentitem.Substring(InStr(currentitem, "|"))
             Else
                 currentitem = currentitem.Substring(InStr(currentitem, "|"))
-                opt = ""
+                archivetype = ""
                 currentitem = currentitem.Substring(InStr(currentitem, "|"))
             End If
-            Dim jelszo As String = currentitem.Substring(0, InStr(currentitem, "|") - 1)
+            Dim recipients As String = currentitem.Substring(0, InStr(currentitem, "|") - 1)
             currentitem = currentitem.Substring(InStr(currentitem, "|"))
-            Dim mpt As String = currentitem.Substring(0, InStr(currentitem, "|") - 1)
+            Dim message As String = currentitem.Substring(0, InStr(currentitem, "|") - 1)
             currentitem = currentitem.Substring(InStr(currentitem, "|"))
-            If opt = "" Then
-                send(f, key, jelszo, mpt, "")
+            If archivetype = "" Then
+                send(f, hely, recipients, message, "")
             Else
-                send(hovament & "Temp\" & filename & "." & opt, key, jelszo, mpt, f & "." & opt)
+                send(hovament & "Temp\" & filename & "." & archivetype, hely, recipients, message, f & "." & archivetype)
             End If
         End If
     End Sub
@@ -282,8 +282,8 @@ Partial Public Class Form1
         ' Each change waits 5 seconds on its own worker thread before copying; every event that
         ' passes the debounce starts a new worker.
         System.Threading.Thread.Sleep(5000)
-        Threading.Interlocked.Increment(threadsworing)
-        If threadsworing > 0 Then
+        Threading.Interlocked.Increment(threadsworking)
+        If threadsworking > 0 Then
             Invoke(Sub() talca.Icon = My.Resources.process)
         End If
         ' "True" converts to Boolean True and takes the folder branch, with args(1) the ListBox2
@@ -295,7 +295,7 @@ Partial Public Class Form1
         End If
         ' Temp holds the 7-Zip archives waiting to be sent, so it is removed only when the last
         ' running worker finishes, never while another worker may still be using it.
-        If Threading.Interlocked.Decrement(threadsworing) = 0 Then
+        If Threading.Interlocked.Decrement(threadsworking) = 0 Then
             If My.Computer.FileSystem.DirectoryExists(hovament & "Temp") Then My.Computer.FileSystem.DeleteDirectory(hovament & "Temp", FileIO.DeleteDirectoryOption.DeleteAllContents)
             Invoke(Sub() talca.Icon = My.Resources.copy)
         End If

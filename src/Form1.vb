@@ -33,7 +33,7 @@ Partial Public Class Form1
     Public server As Boolean
     Public stpos As Point
     Dim delf As Boolean
-    Dim threadsworing As Integer
+    Dim threadsworking As Integer
     Dim pendingsendings As New Collection(Of String)
     Dim docs As New Collection(Of String)
     Dim downloadbegin As Boolean
