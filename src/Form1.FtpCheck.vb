@@ -65,15 +65,15 @@ Partial Public Class Form1
             asd = asd.Substring(InStr(asd, "|"))
             senders.Add(asd.Substring(0, InStr(asd, "|") - 1))
             asd = asd.Substring(InStr(asd, "|"))
-            Dim az As String = asd.Substring(0, InStr(asd, "|") - 1)
-            forras.Add(az)
+            Dim sourcename As String = asd.Substring(0, InStr(asd, "|") - 1)
+            forras.Add(sourcename)
             asd = asd.Substring(InStr(asd, "|"))
             ' Only the last path segment goes to the list box, so "C:\Docs\a.txt" shows as
             ' "a.txt".
-            While InStr(az, IO.Path.DirectorySeparatorChar) <> 0
-                az = az.Substring(InStr(az, IO.Path.DirectorySeparatorChar))
+            While InStr(sourcename, IO.Path.DirectorySeparatorChar) <> 0
+                sourcename = sourcename.Substring(InStr(sourcename, IO.Path.DirectorySeparatorChar))
             End While
-            alistbox1.Items.Add(az)
+            alistbox1.Items.Add(sourcename)
             compress.Add(asd.Substring(0, InStr(asd, "|") - 1))
             asd = asd.Substring(InStr(asd, "|"))
         End While
@@ -85,14 +85,14 @@ Partial Public Class Form1
                 ' source|sender|target| triples.
                 If Not EOF(filenumber) Then asd = LineInput(filenumber)
                 FileClose(filenumber)
-                Dim asc As String = asd
+                Dim rules As String = asd
                 Dim asi As Integer = 0
                 Dim fut As Boolean = False
                 ' The upper bound is fixed when the loop starts. asi tracks the real 1-based
                 ' position and steps back after each removal, so the entry that shifts into its
                 ' place is not skipped. The list box index is asi - 1 because it is 0-based.
                 For i As Integer = 1 To forras.Count
-                    asd = asc
+                    asd = rules
                     asi += 1
                     If InStr(asd, forras(asi) & "|" & senders(asi) & "|") > 0 Then
                         fut = True
@@ -105,7 +105,7 @@ Partial Public Class Form1
                             ' time. Only an explicit No skips the download.
                             If Not (My.Computer.FileSystem.FileExists(asd.Substring(0, InStr(asd, "|") - 1)) AndAlso
                                     FileDateTime(asd.Substring(0, InStr(asd, "|") - 1)) > Convert.ToDateTime(times(asi)) AndAlso
-                                    MsgBox("A letöltés célján már létezik egy olyan fájl, ami később lett módosítva, mint amit most le szeretne tölteni. A fájl elérési útja: " & asd.Substring(0, InStr(asd, "|") - 1) & vbCrLf & "Mindenképpen felül szeretné írni a fájlt?", CType(MsgBoxStyle.Question + MsgBoxStyle.YesNo, Microsoft.VisualBasic.MsgBoxStyle), "Fájlküldés") = MsgBoxResult.No) Then
+                                    MsgBox("A letöltés célján már létezik egy olyan fájl, ami később lett módosítva, mint amit most le szeretne tölteni. A fájl elérési útja: " & asd.Substring(0, InStr(asd, "|") - 1) & vbCrLf & "Mindenképpen felül szeretné írni a fájlt?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Fájlküldés") = MsgBoxResult.No) Then
                                 If started = False Then
                                     started = True
                                     downloadbegin = True
@@ -116,7 +116,7 @@ Partial Public Class Form1
                         Else
                             If Not (My.Computer.FileSystem.FileExists(label7.Text) AndAlso
                                     FileDateTime(label7.Text) > Convert.ToDateTime(times(asi)) AndAlso
-                                    MsgBox("A letöltés célján már létezik egy olyan fájl, ami később lett módosítva, mint amit most le szeretne tölteni. A fájl elérési útja: " & label7.Text & vbCrLf & "Mindenképpen felül szeretné írni a fájlt?", CType(MsgBoxStyle.Question + MsgBoxStyle.YesNo, Microsoft.VisualBasic.MsgBoxStyle), "Fájlküldés") = MsgBoxResult.No) Then
+                                    MsgBox("A letöltés célján már létezik egy olyan fájl, ami később lett módosítva, mint amit most le szeretne tölteni. A fájl elérési útja: " & label7.Text & vbCrLf & "Mindenképpen felül szeretné írni a fájlt?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Fájlküldés") = MsgBoxResult.No) Then
                                 If started = False Then
                                     started = True
                                     downloadbegin = True
@@ -137,24 +137,24 @@ Partial Public Class Form1
                     Else
                         ' With no exact rule, folder rules are tried against growing prefixes of
                         ' the source path. The shortest matching prefix wins.
-                        Dim emp As String = forras(asi)
-                        Dim emp_inter As String = ""
-                        While InStr(emp, IO.Path.DirectorySeparatorChar) <> 0
-                            emp_inter += emp.Substring(0, InStr(emp, IO.Path.DirectorySeparatorChar))
-                            emp = emp.Substring(InStr(emp, IO.Path.DirectorySeparatorChar))
+                        Dim sourcename As String = forras(asi)
+                        Dim prefix As String = ""
+                        While InStr(sourcename, IO.Path.DirectorySeparatorChar) <> 0
+                            prefix += sourcename.Substring(0, InStr(sourcename, IO.Path.DirectorySeparatorChar))
+                            sourcename = sourcename.Substring(InStr(sourcename, IO.Path.DirectorySeparatorChar))
                             ' The leading "|" lets the prefix match only at the start of a field.
-                            If InStr("|" & asd, "|" & emp_inter & "|" & senders(asi) & "|") > 0 Then
+                            If InStr("|" & asd, "|" & prefix & "|" & senders(asi) & "|") > 0 Then
                                 fut = True
-                                asd = asd.Substring(InStr(asd, emp_inter & "|" & senders(asi) & "|") + Len(emp_inter & "|" & senders(asi)))
+                                asd = asd.Substring(InStr(asd, prefix & "|" & senders(asi) & "|") + Len(prefix & "|" & senders(asi)))
                                 Dim celmappa As String = asd.Substring(0, InStr(asd, "|") - 1)
                                 ' For example, source C:\Docs\a\b.txt with rule
                                 ' C:\Docs\|bob|D:\In| gives D:\In\a\b.txt.
-                                Dim cel As String = celmappa + IO.Path.DirectorySeparatorChar + forras(asi).ToString.Substring(Len(emp_inter))
+                                Dim cel As String = celmappa + IO.Path.DirectorySeparatorChar + forras(asi).ToString.Substring(Len(prefix))
                                 ' Rejects targets that ".." segments would move outside the rule's
                                 ' folder. Such an entry is still removed from the list.
                                 If IsInsideFolder(celmappa, cel) AndAlso Not (My.Computer.FileSystem.FileExists(cel) AndAlso
                                         FileDateTime(cel) > Convert.ToDateTime(times(asi)) AndAlso
-                                        MsgBox("A letöltés célján már létezik egy olyan fájl, ami később lett módosítva, mint amit most le szeretne tölteni. " & cel & vbCrLf & "Mindenképpen felül szeretné írni a fájlt?", CType(MsgBoxStyle.Question + MsgBoxStyle.YesNo, Microsoft.VisualBasic.MsgBoxStyle), "Fájlküldés") = MsgBoxResult.No) Then
+                                        MsgBox("A letöltés célján már létezik egy olyan fájl, ami később lett módosítva, mint amit most le szeretne tölteni. " & cel & vbCrLf & "Mindenképpen felül szeretné írni a fájlt?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Fájlküldés") = MsgBoxResult.No) Then
                                     If started = False Then
                                         started = True
                                         downloadbegin = True

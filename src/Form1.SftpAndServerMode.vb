@@ -78,7 +78,7 @@ errorhandle:
         End If
     End Sub
     Private Sub BackgroundWorker1_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
-        Dim sendername As String
+        Dim basename As String
         Dim forrasout As String
         While True
             Try
@@ -93,15 +93,15 @@ errorhandle:
                 If Not uzenet.StartsWith("send") Then LastStatus = uzenet
                 If uzenet.StartsWith("send") Then
                     Dim destination As String
-                    Dim compresse As Integer
-                    Dim dtoc As Boolean
+                    Dim position As Integer
+                    Dim compressed As Boolean
                     ' accept.letolt2 adds records at the end at the same time.
                     SyncLock ClientSocket
-                    compresse = pendingdownloads.Substring(0, InStr(pendingdownloads, "|") - 1)
+                    position = pendingdownloads.Substring(0, InStr(pendingdownloads, "|") - 1)
                     pendingdownloads = pendingdownloads.Substring(InStr(pendingdownloads, "|"))
                     destination = pendingdownloads.Substring(0, InStr(pendingdownloads, "|") - 1)
                     pendingdownloads = pendingdownloads.Substring(InStr(pendingdownloads, "|"))
-                    dtoc = pendingdownloads.Substring(0, InStr(pendingdownloads, "|") - 1)
+                    compressed = pendingdownloads.Substring(0, InStr(pendingdownloads, "|") - 1)
                     pendingdownloads = pendingdownloads.Substring(InStr(pendingdownloads, "|"))
                     End SyncLock
                     forrasout = ""
@@ -112,19 +112,19 @@ errorhandle:
                         forras = forras.Substring(InStr(forras, IO.Path.DirectorySeparatorChar))
                     End While
 
-                    Dim sok As String
-                    sok = forras
-                    While InStr(sok, ".") <> 0
-                        sendername = sendername + sok.Substring(0, InStr(sok, "."))
-                        sok = sok.Substring(InStr(sok, "."))
+                    Dim nevresz As String
+                    nevresz = forras
+                    While InStr(nevresz, ".") <> 0
+                        basename = basename + nevresz.Substring(0, InStr(nevresz, "."))
+                        nevresz = nevresz.Substring(InStr(nevresz, "."))
                     End While
-                    If sendername <> "" Then sendername = sendername.Substring(0, Len(sendername) - 1)
+                    If basename <> "" Then basename = basename.Substring(0, Len(basename) - 1)
 
                     If Not My.Computer.FileSystem.DirectoryExists(hovament + "Temp") Then My.Computer.FileSystem.CreateDirectory(hovament + "Temp")
                     Dim fs As IO.FileStream
                     fs = New IO.FileStream(hovament + "Temp\" + forras, IO.FileMode.Create)
                     While True
-                        darabrec = ClientSocket.Receive(egybuf, 32768, 0)
+                        darabrec = ClientSocket.Receive(egybuf, egybuf.Length, System.Net.Sockets.SocketFlags.None)
                         If darabrec = 0 Then fs.Close() : Exit Sub
                         If darabrec >= 11 Then
                             If System.Text.Encoding.UTF8.GetString(egybuf, darabrec - 11, 11) = "EndTransfer" Then
@@ -136,7 +136,7 @@ errorhandle:
                     End While
                     fs.Flush()
                     fs.Close()
-                    If dtoc = True Then
+                    If compressed = True Then
                         delifinside(destination, 200000000)
                         Shell(Chr(34) + hovament + "7za" + Chr(34) + " x " + Chr(34) + hovament + "Temp\" + forras + Chr(34) + " -o" + Chr(34) + forrasout + Chr(34) + " -y", AppWinStyle.Hide, True)
                     Else
