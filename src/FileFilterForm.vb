@@ -41,7 +41,7 @@ Public Class FileFilterForm
     ''' </summary>
     Public Sub loadch2(ByVal kite As Collections.ObjectModel.Collection(Of String))
         Dim i As Integer
-        For i = 0 To CInt(kite.Count) - 1
+        For i = 0 To kite.Count - 1
             Dim index As Integer = chtexts.Items.IndexOf(kite.Item(i))
             If index = -1 Then
                 chtexts.Items.Add(kite.Item(i))

@@ -27,7 +27,7 @@ Partial Public Class Form1
         If figyel.CheckBox4.Checked Then
             Dim i As Integer
             For i = 1 To FileFilterForm.chtexts.Items.Count
-                If FileFilterForm.CheckStates.Items(i - 1) = True Then kiterj.Add(CStr(FileFilterForm.chtexts.Items(i - 1)))
+                If FileFilterForm.CheckStates.Items(i - 1) = True Then kiterj.Add(FileFilterForm.chtexts.Items(i - 1))
             Next
         End If
 
@@ -35,11 +35,11 @@ Partial Public Class Form1
         ' last, can be cut with InStr up to the next "|". The delete routines read field 0 as a
         ' Boolean, field 1 as the backup location, field 2 as a Boolean and field 3 as the target
         ' folder, so keep this order.
-        _folderEntries.Items.Add(CStr(figyel.CheckBox1.Checked) & "|" & figyel.Label2.Text & "|" & CStr(figyel.CheckBox2.Checked) & "|" & figyel.Label3.Text & "|" & CStr(figyel.CheckBox3.Checked) & "|" & CStr(figyel.CheckBox5.Checked) & "|" & figyel.TextBox1.Text & "|" & CStr(figyel.CheckBox7.Checked) & "|" & figyel.ComboBox1.SelectedItem & "|" & figyel.TextBox6.Text & "|" & figyel.TextBox5.Text & "|")
+        _folderEntries.Items.Add(figyel.CheckBox1.Checked & "|" & figyel.Label2.Text & "|" & figyel.CheckBox2.Checked & "|" & figyel.Label3.Text & "|" & figyel.CheckBox3.Checked & "|" & figyel.CheckBox5.Checked & "|" & figyel.TextBox1.Text & "|" & figyel.CheckBox7.Checked & "|" & figyel.ComboBox1.SelectedItem & "|" & figyel.TextBox6.Text & "|" & figyel.TextBox5.Text & "|")
 
         ' ListBox2, _folderEntries, watcherextensions and mappafswatchers are kept in step. Index
         ' n in each refers to the same watched folder, so all four must be added together.
-        Me.ListBox2.Items.Add(CObj(Me.FolderBrowserDialog1.SelectedPath))
+        Me.ListBox2.Items.Add(Me.FolderBrowserDialog1.SelectedPath)
         Me.watcherextensions.Add(kiterj)
         Me.addmappawatcher(Me.FolderBrowserDialog1.SelectedPath, figyel.CheckBox6.Checked)
 
@@ -135,7 +135,7 @@ hiba:
         On Error GoTo hiba
         ' The location comes from figyel's text box, not from the selected list entry.
         Dim hely As String = figyel.TextBox1.Text
-        Dim ukaz As String
+        Dim winscp As String
         If hely = "" Then
             MsgBox("Nincs megadva se FTP, se SFTP hely.", MsgBoxStyle.Critical, "Hiba")
             Exit Sub
@@ -143,20 +143,20 @@ hiba:
         If Not hely.StartsWith("ftp") Then
             ' hovament is joined directly to the file name, so it must end with a path separator.
             If My.Computer.FileSystem.FileExists(hovament & "winscp.sav") Then
-                ukaz = My.Computer.FileSystem.ReadAllText(hovament & "winscp.sav")
+                winscp = My.Computer.FileSystem.ReadAllText(hovament & "winscp.sav")
             Else
-                Dim dija As New OpenFileDialog
-                dija.FileName = ""
-                dija.Title = "Adja meg az SFTP megnyitásához szükséges WinSCP program elérési útját!"
-                dija.Filter = "Programok|*.exe"
-                dija.ShowDialog()
-                If dija.FileName = "" Then Exit Sub
-                ukaz = dija.FileName
+                Dim dialog As New OpenFileDialog
+                dialog.FileName = ""
+                dialog.Title = "Adja meg az SFTP megnyitásához szükséges WinSCP program elérési útját!"
+                dialog.Filter = "Programok|*.exe"
+                dialog.ShowDialog()
+                If dialog.FileName = "" Then Exit Sub
+                winscp = dialog.FileName
                 ' The chosen WinSCP path is saved, so the dialog appears only while winscp.sav is
                 ' missing.
-                My.Computer.FileSystem.WriteAllText(hovament & "winscp.sav", ukaz, False)
+                My.Computer.FileSystem.WriteAllText(hovament & "winscp.sav", winscp, False)
             End If
-            Shell(ukaz & " sftp://" & hely.Substring(0, InStr(hely, "/") - 1), AppWinStyle.NormalFocus)
+            Shell(winscp & " sftp://" & hely.Substring(0, InStr(hely, "/") - 1), AppWinStyle.NormalFocus)
         Else
             Shell("explorer.exe /n,/e," & hely.Substring(0, Len(hely) - 1), AppWinStyle.MaximizedFocus)
         End If
@@ -236,7 +236,7 @@ hiba:
         ' Any failed delete or parse is passed over silently, and the loop goes on with the next
         ' file.
         On Error Resume Next
-        Dim hogy As Collection = New Collection
+        Dim todelete As Collection = New Collection
         ' delf chooses the source: the file list (ListBox3, with full paths in ListBox1 at the
         ' same index) or the folder list (ListBox2).
         If delf Then
@@ -261,7 +261,7 @@ hiba:
                                 ' In file mode files are deleted at once. The final loop deletes
                                 ' nothing here because it runs only when delf is False.
                                 Kill(myfiles(j))
-                                hogy.Add(myfiles(j))
+                                todelete.Add(myfiles(j))
                             End If
                         Next
                     Else
@@ -269,7 +269,7 @@ hiba:
                         For j = 0 To myfiles.Count - 1
                             If IsBackupFile(myfiles.Item(j)) AndAlso befal_(IO.Path.GetFileName(myfiles(j))) & Mid(GetPartAfterBackupMarker(myfiles(j)), InStr(GetPartAfterBackupMarker(myfiles(j)), ".")) = ListBox3.SelectedItems(i) Then
                                 Kill(myfiles(j))
-                                hogy.Add(myfiles(j))
+                                todelete.Add(myfiles(j))
                             End If
                         Next
                     End If
@@ -287,14 +287,14 @@ hiba:
                         Dim myfiles As Collections.ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(CStr(ListBox2.SelectedItems(i)), FileIO.SearchOption.SearchAllSubDirectories)
                         For j = 0 To myfiles.Count - 1
                             If IsBackupFile(myfiles.Item(j)) Then
-                                hogy.Add(myfiles.Item(j))
+                                todelete.Add(myfiles.Item(j))
                             End If
                         Next
                     Else
                         Dim myfiles As Collections.ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(str.Substring(0, InStr(str, "|") - 1))
                         For j = 0 To myfiles.Count - 1
                             If IsBackupFile(myfiles.Item(j)) Then
-                                hogy.Add(myfiles(j))
+                                todelete.Add(myfiles(j))
                             End If
                         Next
                     End If
@@ -303,9 +303,9 @@ hiba:
         End If
 
         Dim i2 As Integer
-        For i2 = 1 To hogy.Count
-            If Not delf And My.Computer.FileSystem.FileExists(CStr(hogy.Item(i2))) Then
-                Kill(CStr(hogy.Item(i2)))
+        For i2 = 1 To todelete.Count
+            If Not delf And My.Computer.FileSystem.FileExists(todelete.Item(i2)) Then
+                Kill(todelete.Item(i2))
             End If
         Next
     End Sub
@@ -325,7 +325,7 @@ hiba:
 
     Public Sub DeleteSelectedFiles()
         On Error Resume Next
-        Dim hogy As Collection = New Collection
+        Dim todelete As Collection = New Collection
         If delf Then
             Dim i As Integer
             For i = 0 To Me.ListBox3.SelectedItems.Count - 1
@@ -356,15 +356,15 @@ hiba:
                         ' watched folder. With source "C:\src", file "C:\src\a\b.txt" and target
                         ' "D:\dst", this checks "D:\dst\a\b.txt".
                         If My.Computer.FileSystem.FileExists(str.Substring(0, InStr(str, "|") - 1) & myfiles.Item(j).ToString.Substring(Len(Me.ListBox2.SelectedItems(i)))) Then
-                            hogy.Add(str.Substring(0, InStr(str, "|") - 1) & myfiles.Item(j).ToString.Substring(Len(Me.ListBox2.SelectedItems(i))))
+                            todelete.Add(str.Substring(0, InStr(str, "|") - 1) & myfiles.Item(j).ToString.Substring(Len(Me.ListBox2.SelectedItems(i))))
                         End If
                     Next
                 End If
             Next
         End If
         Dim i2 As Integer
-        For i2 = 1 To hogy.Count
-            If Not delf And My.Computer.FileSystem.FileExists(CStr(hogy.Item(i2))) Then Kill(CStr(hogy.Item(i2)))
+        For i2 = 1 To todelete.Count
+            If Not delf And My.Computer.FileSystem.FileExists(todelete.Item(i2)) Then Kill(todelete.Item(i2))
         Next
     End Sub
 

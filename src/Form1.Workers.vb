@@ -3,9 +3,6 @@ Imports System.Collections.ObjectModel
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-#Region "MAGIC"
-#End Region
-
     Private Sub GroupBox4_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
     End Sub
@@ -41,7 +38,6 @@ Partial Public Class Form1
         Dim msg As String
         Dim aliascompress As String
         Dim fn As String
-        Dim xd As Boolean
         While pendingsendings.Count <> 0
             Dim command As String = pendingsendings.Item(0)
             ' InStr is 1-based, so InStr - 1 is the separator's 0-based index, and
@@ -59,8 +55,7 @@ Partial Public Class Form1
             fn = command.Substring(0, InStr(command, "¤") - 1)
             command = command.Substring(InStr(command, "¤"))
             ' Only the exact flag "0" goes to trysend. Any other remainder goes to trysend2.
-            xd = command = "0"
-            If xd Then
+            If command = "0" Then
                 trysend(forras, cel, com, msg, aliascompress, fn)
             Else
                 trysend2(forras, cel, com, msg, aliascompress, fn)
