@@ -22,8 +22,8 @@ Partial Public Class Form1
 
         Dim kiterj As New Collections.ObjectModel.Collection(Of String)
 
-        ' Only extensions ticked in kit are stored. An empty collection is still added to keep the
-        ' indexes in step.
+        ' Only extensions ticked in FileFilterForm are stored. An empty collection is still added
+        ' to keep the indexes in step.
         If figyel.CheckBox4.Checked Then
             Dim i As Integer
             For i = 1 To FileFilterForm.chtexts.Items.Count
